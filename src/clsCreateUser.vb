@@ -1,0 +1,3 @@
+Public Class clsCreateUser
+
+End Class

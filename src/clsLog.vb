@@ -1,0 +1,100 @@
+Imports Microsoft.VisualBasic.Logging
+''' <summary>
+''' Wraps the VB Log object so entries go to a daily file that includes the host name.
+''' </summary>
+Public Class clsLog
+    Dim lLoggerx As New Log
+    Dim lLogger As New FileLogTraceListener
+
+
+
+    Public Sub New()
+        ' Points lLogger at the Log's own default writer so these settings apply to the file that
+        ' WriteEntry writes to.
+        lLogger = lLoggerx.DefaultFileLogWriter
+        lLogger.IncludeHostName = True
+        lLogger.LogFileCreationSchedule = LogFileCreationScheduleOption.Daily
+    End Sub
+
+    Public Sub getLogs()
+        Dim parts As Array
+        Dim clsLg As New clsLog
+        Dim i
+        Dim x = clsLg.getLocation()
+        Dim loc As String = Nothing
+        Dim pth As String = Nothing
+        parts = Split(x, "\")
+
+        ' Joins every part except the last, giving the folder of the log file: "C:\a\b\app.log"
+        ' gives "C:\a\b".
+        For i = 0 To parts.Length - 1
+            If (i <> parts.Length - 1) Then
+                If loc = Nothing Then
+                    loc = parts(i)
+                Else
+                    loc = loc + "\" + parts(i)
+                End If
+            End If
+        Next
+
+        pth = parts(parts.Length - 1)
+        Dim retVal
+        retVal = Shell("explorer """ & loc & """", vbNormalFocus)
+    End Sub
+
+
+    Public Sub getShutdownLogs()
+        Dim parts As Array
+        Dim clsLg As New clsLog
+        Dim i
+        Dim x = clsLg.getLocation()
+        Dim loc As String = Nothing
+        Dim pth As String = Nothing
+        parts = Split(x, "\")
+
+        For i = 0 To parts.Length - 1
+            If (i <> parts.Length - 1) Then
+                If loc = Nothing Then
+                    loc = parts(i)
+                Else
+                    loc = loc + "\" + parts(i)
+                End If
+            End If
+        Next
+        pth = parts(parts.Length - 1)
+
+        Dim retVal
+        Dim sysSi As New clsSystemInfo
+        Dim sysDrive = sysSi.getSystemDrive
+        Dim pth1 As String
+        pth1 = Nothing
+        ' An empty drive letter shows a message and opens nothing.
+        If sysDrive <> "" Then
+            pth1 = sysDrive & ":\WINDOWS\SchedLgU.Txt"
+            retVal = Shell("explorer """ & pth1 & """", vbNormalFocus)
+        Else
+            MsgBox("Problem accessing your system drive: " & sysDrive, MsgBoxStyle.Critical, "PC Sitter Windows Shutdown Logs")
+        End If
+        sysSi = Nothing
+    End Sub
+
+    Public Sub writeLine(ByVal inMsg As String)
+        Try
+            ' Each entry holds the time, the message, user name, app version, Windows version and
+            ' the osName setting.
+            lLoggerx.WriteEntry(Now & " " & inMsg & " --> user:" & Environment.UserName & "--> app vers:" & System.String.Format("Version {0}", My.Application.Info.Version.ToString()) & "-->win vers:" & Environment.OSVersion.ToString() & " | " & My.Settings.osName)
+        Catch ex As Exception
+            ' A failed entry is dropped; the writer settings are applied again for the next call.
+            lLogger = lLoggerx.DefaultFileLogWriter
+            lLogger.IncludeHostName = True
+            lLogger.LogFileCreationSchedule = LogFileCreationScheduleOption.Daily
+        End Try
+    End Sub
+
+    Public Function getLocation() As String
+        ' The path of the file currently in use, which changes daily.
+        Dim loc As String = lLogger.FullLogFileName
+        Return loc
+    End Function
+
+End Class
