@@ -23,16 +23,16 @@ Public Class clsLog
         Dim x = clsLg.getLocation()
         Dim loc As String = Nothing
         Dim pth As String = Nothing
-        parts = Split(x, "\")
+        parts = Split(x, IO.Path.DirectorySeparatorChar)
 
         ' Joins every part except the last, giving the folder of the log file: "C:\a\b\app.log"
         ' gives "C:\a\b".
         For i = 0 To parts.Length - 1
             If (i <> parts.Length - 1) Then
-                If loc = Nothing Then
+                If loc Is Nothing Then
                     loc = parts(i)
                 Else
-                    loc = loc + "\" + parts(i)
+                    loc = loc + IO.Path.DirectorySeparatorChar + parts(i)
                 End If
             End If
         Next

@@ -134,13 +134,13 @@ Public Class cls_ModifyUserAcct
 
             'remove task from clsTasks.vb 
             Dim clsTasks As New clsTasks
-            ' Both task entries (plain and "_text") are removed before any group change. A failing
+            ' Both tasks (the log-off task and the "text" warning task) are removed before any group change. A failing
             ' net command further down still leaves the tasks removed.
             Call clsTasks.deleteTask(Me.CurUser, Nothing)
             clsTasks = Nothing
 
             Dim clsTasks2 As New clsTasks
-            Call clsTasks2.deleteTask(Me.CurUser, "_text")
+            Call clsTasks2.deleteTask(Me.CurUser, "text")
             clsTasks2 = Nothing
 
 

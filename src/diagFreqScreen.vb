@@ -11,6 +11,7 @@ Public Class diagFreqScreen
 
         If rbtWeekly.Checked = True Then
             Me.Hide()
+            diagWeekly.Show()
         End If
 
 

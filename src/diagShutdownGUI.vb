@@ -1,5 +1,5 @@
 Public Class diagShutdownGUI
-    Private clsLogger As clsLog
+    Private clsLogger As New clsLog
     ''' <summary>
     ''' Seconds left; with the 1000 ms timer interval this is about one minute.
     ''' </summary>

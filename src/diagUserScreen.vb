@@ -102,7 +102,7 @@ Public Class diagUserScreen
             shutOne = Nothing
 
             Dim shutText As New clsTasks()
-            shutText.deleteTask(isXPHomeUser(), "_text")
+            shutText.deleteTask(isXPHomeUser(), "text")
             shutText = Nothing
             MsgBox("Successfully deleted " & currentUserSel & "'s scheduled shutdown")
         End If

@@ -21,6 +21,8 @@ Module m_systemHours
                 Exit Sub
 
             End If
+            ' The command interpreter runs the line, so that its redirection writes the file.
+            Shell("cmd /c " & inStringCmd, AppWinStyle.Hide, True)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

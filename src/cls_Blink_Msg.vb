@@ -1,0 +1,25 @@
+''' <summary>
+''' A reminder below the shutdown time that the form's timer blinks by setting Text to lMsg and
+''' clearing it again.
+''' </summary>
+Public Class cls_Blink_Msg
+    Inherits TextBox
+
+    Public lMsg As String
+
+    ''' <summary>
+    ''' Sets the background colour from red, green, blue and alpha, and keeps the message in lMsg.
+    ''' </summary>
+    Public Sub initialize(ByVal inRed As Integer, ByVal inGreen As Integer, ByVal inBlue As Integer, ByVal inAlpha As Integer, ByVal inMessage As String)
+        lMsg = inMessage
+        Text = inMessage
+        BackColor = Color.FromArgb(inAlpha, inRed, inGreen, inBlue)
+        BorderStyle = BorderStyle.None
+        Multiline = True
+        ReadOnly = True
+        TabStop = False
+        TextAlign = HorizontalAlignment.Center
+        Location = New Point(168, 256)
+        Size = New Size(255, 32)
+    End Sub
+End Class

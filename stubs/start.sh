@@ -1,0 +1,27 @@
+#!/usr/bin/env bash
+# Start command: builds the program and its stand-ins, lays out the simulated Windows machine of
+# shared/HOST.md (WINHOST, the C: drive folder, the install folder, WINDIR), and runs the program
+# with mono from its install folder, starting an Xvfb when there is no DISPLAY.
+set -euo pipefail
+repo=$(cd "$(dirname "$0")/.." && pwd)
+dotnet build "$repo/PCSitterLite.sln" -nologo -v quiet
+
+export WINHOST=${WINHOST:-$HOME/winhost}
+install="$WINHOST/C:/Program Files/PC Sitter"
+export WINDIR="$WINHOST/C:/WINDOWS"
+mkdir -p "$install" "$WINDIR/Tasks" "$WINDIR/system32/config" "$WINHOST/EventLog"
+cp -r "$repo/src/bin/Debug/net48/." "$install/"
+cp "$repo/stubs/out/NtRights.exe" "$install/"
+
+export MONO_EVENTLOG_TYPE="local:$WINHOST/EventLog"
+export MONO_REGISTRY_PATH="$WINHOST/registry"
+export MONO_IOMAP=all
+export PATH="$repo/stubs/bin:$PATH"
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :77 -screen 0 1024x768x24 >/dev/null 2>&1 &
+  trap 'kill $!' EXIT
+  export DISPLAY=:77
+  sleep 1
+fi
+cd "$install"
+mono PCSitterLite.exe
