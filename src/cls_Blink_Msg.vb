@@ -16,7 +16,7 @@ Public Class cls_Blink_Msg
         BackColor = Color.FromArgb(inAlpha, inRed, inGreen, inBlue)
         BorderStyle = BorderStyle.None
         Multiline = True
-        ReadOnly = True
+        Me.ReadOnly = True
         TabStop = False
         TextAlign = HorizontalAlignment.Center
         Location = New Point(168, 256)

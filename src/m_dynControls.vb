@@ -1,9 +1,13 @@
-Public Module m_dynControls
+''' <summary>
+''' Lists built from WMI queries. A class rather than a module, so that its createUserList does not
+''' clash with m_dynUserList.createUserList where the forms call that one unqualified.
+''' </summary>
+Public Class m_dynControls
 
     ''' <summary>
     ''' The account names that the WMI query returns, joined by commas.
     ''' </summary>
-    Public Function createUserList(ByVal inUserAcct As Management.ManagementObject, ByVal inObj As Management.ManagementObjectSearcher) As String
+    Public Shared Function createUserList(ByVal inUserAcct As Management.ManagementObject, ByVal inObj As Management.ManagementObjectSearcher) As String
         Dim names As String = Nothing
         Dim objItem
         For Each objItem In inObj.Get
@@ -17,4 +21,4 @@ Public Module m_dynControls
         Return names
     End Function
 
-End Module
+End Class

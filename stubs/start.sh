@@ -19,7 +19,8 @@ export MONO_IOMAP=all
 export PATH="$repo/stubs/bin:$PATH"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :77 -screen 0 1024x768x24 >/dev/null 2>&1 &
-  trap 'kill $!' EXIT
+  xvfb=$!
+  trap "kill $xvfb" EXIT
   export DISPLAY=:77
   sleep 1
 fi

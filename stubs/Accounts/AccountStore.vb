@@ -119,7 +119,7 @@ Namespace WinHost
                 sb.Append(String.Join(ControlChars.Tab, "right", r(0), r(1))).Append(vbLf)
             Next
             Directory.CreateDirectory(Path.GetDirectoryName(FilePath))
-            File.WriteAllText(FilePath, sb.ToString, Encoding.UTF8)
+            File.WriteAllText(FilePath, sb.ToString, New UTF8Encoding(False))
         End Sub
 
         ''' <summary>The user of that name (any case), or Nothing.</summary>

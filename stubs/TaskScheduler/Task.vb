@@ -270,6 +270,7 @@ Public Class Task
         dialog.Controls.Add(box)
         dialog.Controls.Add(okButton)
         dialog.AcceptButton = okButton
+        dialog.ActiveControl = okButton
         dialog.ShowDialog()
         dialog.Dispose()
     End Sub
