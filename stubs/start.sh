@@ -4,7 +4,9 @@
 # with mono from its install folder, starting an Xvfb when there is no DISPLAY.
 set -euo pipefail
 repo=$(cd "$(dirname "$0")/.." && pwd)
-dotnet build "$repo/PCSitterLite.sln" -nologo -v quiet
+for project in src/PCSitterLite.vbproj stubs/net/net.vbproj stubs/cmd/cmd.vbproj stubs/NtRights/NtRights.vbproj; do
+  dotnet build "$repo/$project" -nologo -v quiet
+done
 
 export WINHOST=${WINHOST:-$HOME/winhost}
 install="$WINHOST/C:/Program Files/PC Sitter"

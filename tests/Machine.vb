@@ -1,6 +1,8 @@
 Imports System.Diagnostics
 Imports System.Reflection
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' A fresh simulated Windows machine for one test (shared/HOST.md): WINHOST in a temporary folder,
 ''' the install folder as working directory, WINDIR, the event log and stubs/bin first on PATH.

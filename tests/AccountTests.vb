@@ -1,0 +1,58 @@
+''' <summary>
+''' The local accounts as the program reads and lists them.
+''' </summary>
+Public Class AccountTests
+
+    <Fact>
+    Public Sub OnlyAnAdministratorGetsIn()
+        Using m As New Machine
+            Assert.True(New clsSystemInfo().isAdmin())
+            m.Net("localgroup Users " & Environment.UserName & " /add")
+            m.Net("localgroup Administrators " & Environment.UserName & " /delete")
+            Using boxes As New MsgBoxes
+                Assert.False(New clsSystemInfo().isAdmin())
+                Assert.Contains("You are not an Administrator", boxes.Texts.Single())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AccountListsShowEveryAccountOrTheLimitedOnes()
+        Using m As New Machine
+            m.AddAccount("kid", "Kid Account", limited:=True)
+            m.AddAccount("bob", "Bob Builder")
+            Using f As New Form
+                Dim info As New clsUserInfo
+                info.getSystemLists(Environment.MachineName)
+                Dim all = New clsUserListBox().initBox(f, 0, 0, 200, 200, "AdminUserListBox")
+                m_dynUserList.createUserList(info, True, all, True)
+                Dim rows = all.Items.Cast(Of ListViewItem)().ToDictionary(Function(r) r.Text)
+                Assert.Equal({"bob", "kid*"}, rows.Keys.OrderBy(Function(k) k))
+                Assert.Equal(Color.Red, rows("kid*").ForeColor)
+                Assert.Equal("Kid Account", rows("kid*").SubItems(1).Text)
+
+                Dim limited = New clsUserListBox().initBox(f, 0, 0, 200, 200, "LogonUserListBox")
+                m_dynUserList.createUserList(info, True, limited, False)
+                Assert.Equal({"kid"}, limited.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GeneratedBatchFileGivesTheAccountFileThatReadFileTakesApart()
+        Using m As New Machine
+            m.AddAccount("kid", "Kid Account", limited:=True)
+            Call New clsMakeBatchs().makeFiles()
+            Dim settings As New clsSettingsFile
+            Assert.True(settings.openFile("kid.txt", "kid"))
+            settings.readFile()
+            settings.closeFile()
+            Assert.Equal("kid", settings.UserName)
+            Assert.Equal("Kid Account", settings.FullName)
+            Assert.StartsWith("Modified by PC Sitter", settings.Comment)
+            Assert.Equal("Never", settings.LastLogon)
+            Assert.Equal("All", settings.LogonHrsAllowed(0))
+            Assert.Equal("Users", settings.GroupsBelong)
+        End Using
+    End Sub
+End Class
