@@ -3,7 +3,9 @@ Imports Microsoft.VisualBasic.Logging
 ''' Wraps the VB Log object so entries go to a daily file that includes the host name.
 ''' </summary>
 Public Class clsLog
-    Dim lLoggerx As New Log
+    ' One log for all instances: Mono's FileLogTraceListener, unlike the .NET Framework's, does not
+    ' share its open file with another listener, so a second Log's entries would be lost.
+    Shared lLoggerx As New Log
     Dim lLogger As New FileLogTraceListener
 
 

@@ -67,7 +67,7 @@ Public Class frmHelpMain
             Exit Sub
         End If
         Dim name As String = selectedName()
-        Dim file As String = Application.StartupPath & "\" & name & "_settings.htm"
+        Dim file As String = CurDir() & "\" & name & "_settings.htm"
         Dim html As New clsHTMLGen
         html.writeFile(name, selectedFullName(), file)
         openFile(file)
@@ -79,7 +79,7 @@ Public Class frmHelpMain
         End If
         Dim name As String = selectedName()
         Dim fullName As String = selectedFullName()
-        Dim file As String = Application.StartupPath & "\" & name & "_logon.htm"
+        Dim file As String = CurDir() & "\" & name & "_logon.htm"
         ' An empty full name would match every event, so the account name stands in for it.
         Dim evtFullName As String = fullName
         If evtFullName = "" Then

@@ -29,6 +29,8 @@ Public Class Machine
         Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & Path.Combine(Root, "EventLog"))
         Environment.SetEnvironmentVariable("PATH", Path.Combine(Repo, "stubs", "bin") & Path.PathSeparator & basePath)
         Environment.CurrentDirectory = Install
+        ' The US English machine the program was written for.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
     End Sub
 
     Private Shared Function FindRepo() As String
@@ -59,6 +61,38 @@ Public Class Machine
         Net("localgroup Users """ & name & """ /add")
         If limited Then Net("user """ & name & """ /comment:""Modified by PC Sitter: " & Now & """")
     End Sub
+
+    ''' <summary>
+    ''' Selects the row of a form's account list and clicks it, as a person does.
+    ''' </summary>
+    Public Shared Sub ClickRow(ByVal inForm As Form, ByVal listName As String, ByVal rowText As String)
+        Dim list As ListView = inForm.Controls(listName)
+        list.Items.Cast(Of ListViewItem)().First(Function(r) r.Text = rowText).Selected = True
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' What explorer was handed; the program does not wait for explorer, so this does.
+    ''' </summary>
+    Public Function ExplorerLog() As String
+        Dim logFile = Path.Combine(WinDir, "explorer.log")
+        Dim until = Now.AddSeconds(20)
+        Do Until File.Exists(logFile) OrElse Now > until
+            Threading.Thread.Sleep(100)
+        Loop
+        Return File.ReadAllText(logFile).Trim()
+    End Function
+
+    ''' <summary>
+    ''' The program's log as it stands, its buffered entries written out first.
+    ''' </summary>
+    Public Shared Function LogText() As String
+        Dim programLog As Log = GetType(clsLog).GetField("lLoggerx", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        programLog.DefaultFileLogWriter.Flush()
+        Using reader As New StreamReader(New FileStream(programLog.DefaultFileLogWriter.FullLogFileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd()
+        End Using
+    End Function
 
     Public Function TaskFiles() As String()
         Return Directory.GetFiles(Path.Combine(WinDir, "Tasks")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()

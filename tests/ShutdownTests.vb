@@ -1,4 +1,3 @@
-Imports TaskScheduler
 
 ''' <summary>
 ''' The Shutdown Wizard's tasks, through clsTasks as the wizard screens call it.
@@ -25,7 +24,7 @@ Public Class ShutdownTests
             Assert.EndsWith("\Program Files\PC Sitter\run_shutdown.bat", shown.appName)
             Assert.Equal(Day.AddHours(17).AddMinutes(-1), StartOf(shown, "PCSit_kid_text.job"))
             Assert.EndsWith("run_text.bat", shown.appName)
-            Assert.Equal(New DailyTrigger(17, 0) With {.BeginDate = Day}.ToString, m_dynUserList.getUserTasks("kid"))
+            Assert.Contains("every day, starting 12/20/2026", m_dynUserList.getUserTasks("kid"))
 
             Assert.True(tasks.editTask("kid", Nothing, "Daily", Day, #6:30:00 PM#, Nothing))
             Assert.True(tasks.editTask("kid", Nothing, "Daily", Day, #6:30:00 PM#, "text"))

@@ -51,10 +51,10 @@ Public Class StartupTests
         Using m As New Machine
             Dim log As New clsLog
             log.writeLine("test")
-            Using main As New frmMainScreen
-                main.LogsToolStripMenuItem.DropDownItems("ViewLogToolStripMenuItem").PerformClick()
-            End Using
-            Assert.Equal(Path.GetDirectoryName(log.getLocation()), File.ReadAllText(Path.Combine(m.WinDir, "explorer.log")).Trim())
+            Dim main = My.MyProject.Forms.frmMainScreen
+            main.Show()
+            main.LogsToolStripMenuItem.DropDownItems("ViewLogToolStripMenuItem").PerformClick()
+            Assert.Equal(Path.GetDirectoryName(log.getLocation()), m.ExplorerLog())
         End Using
     End Sub
 
@@ -70,10 +70,7 @@ Public Class StartupTests
             Loop
             Assert.Equal("Time before shutdown: 59", countdown.txtTime.Text)
             countdown.Close()
-            Dim log = New clsLog().getLocation()
-            Using reader As New StreamReader(New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-                Assert.Contains("This shutdown application was closed by UserClosing", reader.ReadToEnd())
-            End Using
+            Assert.Contains("This shutdown application was closed by UserClosing", Machine.LogText())
         End Using
     End Sub
 
