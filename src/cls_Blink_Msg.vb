@@ -22,4 +22,16 @@ Public Class cls_Blink_Msg
         Location = New Point(168, 256)
         Size = New Size(255, 32)
     End Sub
+
+    ''' <summary>
+    ''' The form scaled its own controls to its font before this one was added, so this one is
+    ''' scaled alike when it is added: from the forms' designer font size (6, 13) to the present one.
+    ''' </summary>
+    Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+        MyBase.OnParentChanged(e)
+        Dim form As ContainerControl = TryCast(Parent, ContainerControl)
+        If form IsNot Nothing Then
+            Scale(New SizeF(form.CurrentAutoScaleDimensions.Width / 6.0F, form.CurrentAutoScaleDimensions.Height / 13.0F))
+        End If
+    End Sub
 End Class
