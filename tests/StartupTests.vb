@@ -104,4 +104,14 @@ Public Class StartupTests
             End Using
         End Using
     End Sub
+    <Fact>
+    Public Sub SettingsASessionDidNotReadKeepTheirDefaults()
+        Dim session As New My.MySettings
+        session.osName = "XP Pro"
+        session.Save()
+        Dim nextSession As New My.MySettings
+        Assert.Equal("XP Pro", nextSession.osName)
+        Assert.Equal("HH:mm", nextSession.UnivTimeFormat)
+        Assert.Equal("hh:mm tt", nextSession.USTimeFormat)
+    End Sub
 End Class
