@@ -15,7 +15,6 @@ Public Class diagDailySuccess
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        closeWizardScreens()
         Me.Close()
     End Sub
 
