@@ -134,8 +134,8 @@ Public Class cls_ModifyUserAcct
 
             'remove task from clsTasks.vb 
             Dim clsTasks As New clsTasks
-            ' Both tasks (the log-off task and the "text" warning task) are removed before any group change. A failing
-            ' net command further down still leaves the tasks removed.
+            ' Both tasks (the log-off task and the "text" warning task) are removed before any group
+            ' change. A failing net command further down still leaves the tasks removed.
             Call clsTasks.deleteTask(Me.CurUser, Nothing)
             clsTasks = Nothing
 
