@@ -16,6 +16,8 @@ Public Class clsLog
         lLogger = lLoggerx.DefaultFileLogWriter
         lLogger.IncludeHostName = True
         lLogger.LogFileCreationSchedule = LogFileCreationScheduleOption.Daily
+        ' Each entry is in the file when writeLine returns, so none is lost when the program ends.
+        lLogger.AutoFlush = True
     End Sub
 
     Public Sub getLogs()
@@ -90,6 +92,7 @@ Public Class clsLog
             lLogger = lLoggerx.DefaultFileLogWriter
             lLogger.IncludeHostName = True
             lLogger.LogFileCreationSchedule = LogFileCreationScheduleOption.Daily
+            lLogger.AutoFlush = True
         End Try
     End Sub
 

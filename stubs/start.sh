@@ -18,6 +18,14 @@ cp "$repo/stubs/out/NtRights.exe" "$install/"
 export MONO_EVENTLOG_TYPE="local:$WINHOST/EventLog"
 export MONO_REGISTRY_PATH="$WINHOST/registry"
 export MONO_IOMAP=all
+# The two registry keys that every Windows XP has and the program reads and rewrites (HOST.md), laid
+# out when they are not there yet.
+csharp -e 'var r = Microsoft.Win32.Registry.LocalMachine;
+var lsa = r.CreateSubKey("SYSTEM\\CurrentControlSet\\Control\\Lsa");
+if (lsa.GetValue("limitblankpassworduse") == null) lsa.SetValue("limitblankpassworduse", 1, Microsoft.Win32.RegistryValueKind.DWord);
+var winlogon = r.CreateSubKey("SOFTWARE\\Microsoft\\Windows NT\\CurrentVersion\\Winlogon");
+if (winlogon.GetValue("allocatedasd") == null) winlogon.SetValue("allocatedasd", "0");
+lsa.Close(); winlogon.Close();'
 export PATH="$repo/stubs/bin:$PATH"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :77 -screen 0 1024x768x24 >/dev/null 2>&1 &

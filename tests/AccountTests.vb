@@ -10,8 +10,11 @@ Public Class AccountTests
             m.Net("localgroup Users " & Environment.UserName & " /add")
             m.Net("localgroup Administrators " & Environment.UserName & " /delete")
             Using boxes As New MsgBoxes
-                Assert.False(New clsSystemInfo().isAdmin())
+                My.MyProject.Forms.frmMainScreen.Show()
                 Assert.Contains("You are not an Administrator", boxes.Texts.Single())
+                Assert.Contains("PC Sitter Access violation. User " & Environment.UserName, Machine.LogText())
+                ' Takes the quit that Application.Exit posted, which would end the next message box.
+                Application.DoEvents()
             End Using
         End Using
     End Sub

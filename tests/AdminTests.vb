@@ -89,6 +89,7 @@ Public Class AdminTests
             Assert.Contains("Successful Logon", html)
             Assert.Contains("User Logoff", html)
             Assert.DoesNotContain("bob", html)
+            Assert.Equal(m.Install & "\kid_logon.htm", m.ExplorerLog())
         End Using
     End Sub
 End Class

@@ -17,8 +17,11 @@ Public Class Machine
     Public ReadOnly WinDir As String = Path.Combine(Root, "C:", "WINDOWS")
 
     Shared Sub New()
-        ' Mono reads the registry's place once a process.
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "winhost-registry-" & Guid.NewGuid().ToString("N")))
+        ' Mono reads the registry's place once a process, and the program opens its log once; each
+        ' test run has its own.
+        Dim run = Path.Combine(Path.GetTempPath(), "winhost-run-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(run, "registry"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(run, "config"))
     End Sub
 
     Public Sub New()
@@ -77,19 +80,17 @@ Public Class Machine
     Public Function ExplorerLog() As String
         Dim logFile = Path.Combine(WinDir, "explorer.log")
         Dim until = Now.AddSeconds(20)
-        Do Until File.Exists(logFile) OrElse Now > until
+        Do Until (File.Exists(logFile) AndAlso New FileInfo(logFile).Length > 0) OrElse Now > until
             Threading.Thread.Sleep(100)
         Loop
         Return File.ReadAllText(logFile).Trim()
     End Function
 
     ''' <summary>
-    ''' The program's log as it stands, its buffered entries written out first.
+    ''' The program's log file as the program leaves it.
     ''' </summary>
     Public Shared Function LogText() As String
-        Dim programLog As Log = GetType(clsLog).GetField("lLoggerx", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        programLog.DefaultFileLogWriter.Flush()
-        Using reader As New StreamReader(New FileStream(programLog.DefaultFileLogWriter.FullLogFileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+        Using reader As New StreamReader(New FileStream(New clsLog().getLocation(), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             Return reader.ReadToEnd()
         End Using
     End Function
