@@ -25,8 +25,8 @@ Public Class clsEventLog
                     ' that use the newer ID scheme produce no matches.
                     If evlog.Entries(ii).InstanceId = 528 Or evlog.Entries(ii).InstanceId = 530 Or evlog.Entries(ii).InstanceId = 538 Or evlog.Entries(ii).InstanceId = 551 Then
                         ' This is a substring match, so a name contained in another name also
-                        ' matches.
-                        If evlog.Entries(ii).Message.Contains(inUser) Or evlog.Entries(ii).Message.Contains(inFullName) Then
+                        ' matches. An empty full name is not matched, as it is in every message.
+                        If evlog.Entries(ii).Message.Contains(inUser) Or (inFullName <> "" AndAlso evlog.Entries(ii).Message.Contains(inFullName)) Then
                             logCtTotal = logCtTotal + 1
                             logHOurs = vbCrLf & "Time: " & evlog.Entries(ii).TimeGenerated.ToString
                             logData.Add(evlog.Entries(ii).Message + logHOurs)

@@ -57,7 +57,7 @@ Public Class clsHTMLGen
             htmlWriter.WriteLine("background-color: gray;}")
             htmlWriter.WriteLine("table{")
             htmlWriter.WriteLine("background-repeat: repeat-x;")
-            htmlWriter.WriteLine("background-position; center right;")
+            htmlWriter.WriteLine("background-position: center right;")
             htmlWriter.WriteLine("background-image:")
             htmlWriter.WriteLine("url('" & displayBG & "')")
             htmlWriter.WriteLine("}")
@@ -167,6 +167,7 @@ Public Class clsHTMLGen
                             neverRun = True
                         Else
                             htmlWriter.WriteLine(taskHandler.lastRunTime)
+                            neverRun = False
                         End If
                         htmlWriter.WriteLine("</TD></TR>")
                         htmlWriter.WriteLine("<TH width=35% align=left style='font-weight:bold;' bgcolor=#DADADA >Status</TH>" _

@@ -41,7 +41,7 @@ Public Class clsHTMLGenEvtLog
         fw.WriteLine("background-color: gray;}")
         fw.WriteLine("table{")
         fw.WriteLine("background-repeat: repeat-x;")
-        fw.WriteLine("background-position; center right;")
+        fw.WriteLine("background-position: center right;")
         fw.WriteLine("background-image:")
         ' The watermark is referenced by its absolute path under the application folder, so the
         ' page shows it only on this machine.
@@ -97,9 +97,9 @@ Public Class clsHTMLGenEvtLog
         fw.WriteLine("<THEAD height=10% >")
         fw.WriteLine("<TR>")
         If My.Settings.osName = "XP Home" Then
-            fw.WriteLine("<TD colspan=8><H2>LogOn/LogOff <BR>Report For " & inUserTag & " </H2>")
+            fw.WriteLine("<TD colspan=8><H2>LogOn/LogOff <BR>Report For " & System.Net.WebUtility.HtmlEncode(inUserTag) & " </H2>")
         Else
-            fw.WriteLine("<TD colspan=8><H2>LogOn/LogOff <BR>Report For " & inUserTag & " </H2>")
+            fw.WriteLine("<TD colspan=8><H2>LogOn/LogOff <BR>Report For " & System.Net.WebUtility.HtmlEncode(inUserTag) & " </H2>")
         End If
 
         ' Counts every entry, including any whose first line matches no known event type.
@@ -147,7 +147,7 @@ Public Class clsHTMLGenEvtLog
                             ' separates it from the text. The branches below set mUrl but do not
                             ' pass it.
                             fw.WriteLine("<a href='#' onclick=""richToolTip('The user account and password are correct; however the logon attempt failed because it occurred outside the hours that the user is allowed to log on.," & mUrl & "')"">")
-                            fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ""))
+                            fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "")))
                             fw.WriteLine("</a>")
                             'A logon session was successfully created for the user. = 528
                         ElseIf myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "").Contains("Successful Logon") Then
@@ -155,7 +155,7 @@ Public Class clsHTMLGenEvtLog
                             mUrl = "http://www.microsoft.com/technet/support/ee/SearchResults.aspx?Type=0&Message=" & 528
 
                             fw.WriteLine("<a href='#' onclick=""richToolTip('A logon session was successfully created for the user.')"">")
-                            fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ""))
+                            fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "")))
                             fw.WriteLine("</a>")
                             'User Logoff  = 538
                         ElseIf myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "").Contains("User Logoff") Then
@@ -163,7 +163,7 @@ Public Class clsHTMLGenEvtLog
                             mUrl = "http://www.microsoft.com/technet/support/ee/SearchResults.aspx?Type=0&Message=" & 538
 
                             fw.WriteLine("<a href='#' onclick=""richToolTip('Indicates that a user has logged off.')"">")
-                            fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ""))
+                            fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "")))
                             fw.WriteLine("</a>")
                             'User initiated logoff = 551
                         ElseIf myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "").Contains("User initiated logoff") Then
@@ -171,10 +171,10 @@ Public Class clsHTMLGenEvtLog
                             mUrl = "http://www.microsoft.com/technet/support/ee/SearchResults.aspx?Type=0&Message=" & 551
 
                             fw.WriteLine("<a href='#' onclick=""richToolTip('This user logged off the system.')"">")
-                            fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ""))
+                            fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "")))
                             fw.WriteLine("</a>")
                         Else
-                            fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ""))
+                            fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", "")))
                         End If
 
                     End If
@@ -187,7 +187,7 @@ Public Class clsHTMLGenEvtLog
                     ' Only the last line is used, with its "Time:" label removed.
                     If idVal = myLine.length - 1 Then
 
-                        fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace("Time:", "") & "<BR>")
+                        fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace("Time:", "")) & "<BR>")
 
                     End If
                 Next
@@ -202,7 +202,7 @@ Public Class clsHTMLGenEvtLog
                     ' colon so that label and value read apart.
                     If myLine(idVal).ToString.Length() > 1 And idVal <> 0 And idVal <> myLine.length - 1 Then
 
-                        fw.WriteLine(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ": ") & "<BR>")
+                        fw.WriteLine(System.Net.WebUtility.HtmlEncode(myLine(idVal).Replace(vbTab, "").ToString.Replace(":", ": ")) & "<BR>")
 
                     End If
                 Next
@@ -246,6 +246,7 @@ Public Class clsHTMLGenEvtLog
         fw.WriteLine("</BODY>")
         fw.WriteLine("</HTML>")
         fw.Close()
+        tmpBoolean = True
 
         Return tmpBoolean
 

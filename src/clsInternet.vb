@@ -6,8 +6,8 @@ Public Class clsInternet
     ''' folder, connection and menu-verb names.
     ''' </summary>
     Private Sub testingCOnn()
-        ' Flag to alternate between enable/disable
-        Dim mFlag As Boolean = True
+        ' Flag to alternate between enable/disable; Static keeps it from one call to the next
+        Static mFlag As Boolean = True
         ' Name of LAN connection
         Dim mConectionName As String = "Local Area Connection"
         ' Strings to find in context menu (Windows XP)
@@ -68,10 +68,11 @@ Public Class clsInternet
 
         ' Execute "enable" or "disable", 
         ' according to value of mFlag
+        ' A verb that the menu does not offer (already in that state) is skipped.
         If mFlag Then
-            mVerbEnable.DoIt()
+            If mVerbEnable IsNot Nothing Then mVerbEnable.DoIt()
         Else
-            mVerbDisable.DoIt()
+            If mVerbDisable IsNot Nothing Then mVerbDisable.DoIt()
         End If
     End Sub
 

@@ -38,14 +38,14 @@ Public Class clsListViewComparer
             ' numerically, although it sorts after it as text. A mixed pair falls back to a
             ' culture-sensitive string compare.
             If IsNumeric(string_x) And IsNumeric(string_y) Then
-                Return Val(string_x).CompareTo(Val(string_y))
+                Return CDbl(string_x).CompareTo(CDbl(string_y))
             Else
                 Return String.Compare(string_x, string_y)
             End If
         Else
             If IsNumeric(string_x) And IsNumeric(string_y) Then
                 ' Descending order swaps the arguments instead of negating the result.
-                Return Val(string_y).CompareTo(Val(string_x))
+                Return CDbl(string_y).CompareTo(CDbl(string_x))
             Else
                 Return String.Compare(string_y, string_x)
             End If

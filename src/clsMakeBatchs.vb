@@ -67,6 +67,7 @@ Public Class clsMakeBatchs
             swFU.WriteLine("net user %1 > %1.txt")
             swFU.WriteLine("exit")
             swFU.Close()
+            rtn = True
         Else
             MsgBox("Problem making batch files. PC Sitter thinks your system drive is " & sysDrive, MsgBoxStyle.Critical, "PC Sitter Batch Files")
         End If

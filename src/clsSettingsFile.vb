@@ -107,16 +107,17 @@ Public Class clsSettingsFile
                     'Use the last two strings in the array--- these should be local group memberships
                     GroupsBelongArr = tempBufArray
                     'index into string
-                    indexPos = strLine.LastIndexOf("*") + 1
+                    indexPos = strLine.IndexOf("*") + 1
 
                     'trim line read from temp file and assign to variable in array for display in UI 
                     strLine = Trim(strLine.Substring(indexPos))
-                    'strip out commas from string
-                    strValue = strLine.Replace(",", "")
+                    'strip out commas from string; the groups are listed as "Administrators, Users"
+                    strValue = Trim(strLine.Replace(",", "").Replace(" *", "*")).Replace("*", ", ")
 
                     'second to last column that has logon times and days
                     'if less than encounter  -- / results in starting and ending times appended
-                ElseIf strLine.Contains("hours allowed") Or strLine.Contains("-") Then
+                    ' Further ranges come on lines with no label, which start with a comma here.
+                ElseIf strLine.Contains("hours allowed") Or (strLine.StartsWith(",") And strLine.Contains("-")) Then
                     'index into string
                     indexPos = strLine.LastIndexOf(",") + 1
                     'trim line read from temp file and assign to variable in array for display in UI 
@@ -145,6 +146,8 @@ Public Class clsSettingsFile
 
                     ' Each hours line is added here. getAllValues shows only the first one.
                     LogonHrsAllowed.Add(strLine)
+                    ' Only the first hours line takes a place in the list below.
+                    If LogonHrsAllowed.Count > 1 Then Continue Do
 
                     strValue = strLine
 
@@ -170,11 +173,11 @@ Public Class clsSettingsFile
                             'trim line read from temp file and assign to variable in array for display in UI 
                             strLine = Trim(strLine.Substring(indexPos))
 
-                            ' tmpStr(0) is the date text, kept as it is. tmpStr(1) is the time,
-                            ' which goes through CDate and the current culture. A value that does
-                            ' not convert throws, and the catch below logs it.
+                            ' tmpStr(0) is the date text, kept as it is. The rest is the time with
+                            ' its AM/PM, which goes through CDate and the current culture. A value
+                            ' that does not convert throws, and the catch below logs it.
                             Dim tmpStr = Split(strLine, " ")
-                            strDate = CDate(tmpStr(1))
+                            strDate = CDate(strLine.Substring(tmpStr(0).Length))
                             lastLog = Format(CDate(strDate), "t")
                             strLine = tmpStr(0) + " (mm/dd/yyyy) " + lastLog
 
@@ -192,8 +195,8 @@ Public Class clsSettingsFile
                 End If
 
 
-                ' Exactly one entry is added per line read, blank and header lines included. The
-                ' fixed indexes below depend on this one-to-one order.
+                ' Exactly one entry is added per line read, blank and header lines included, but for
+                ' the further logon hours lines. The fixed indexes below depend on this order.
                 tempArray.Add(strValue)
             Loop
         Catch eSys As Exception

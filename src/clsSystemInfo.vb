@@ -159,7 +159,7 @@ Public Class clsSystemInfo
         Dim subKey As Microsoft.Win32.RegistryKey
         Dim sk1 As String
         Dim uninstallKey As Microsoft.Win32.RegistryKey = _
-            registryRoot.HKeyLocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\", True)
+            registryRoot.HKeyLocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\", False)
 
         Dim uninstSubkeys As String() = uninstallKey.GetSubKeyNames()
 
@@ -168,8 +168,10 @@ Public Class clsSystemInfo
 
             ' A subkey with no DisplayName adds Nothing, so the list can hold empty entries.
             arrPrgValue.Add(subKey.GetValue("DisplayName"))
+            subKey.Close()
 
         Next
+        uninstallKey.Close()
 
 
         ' The running application's own product name is always added as the last entry.

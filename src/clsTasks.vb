@@ -482,8 +482,8 @@ ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inH
     End Sub
 
     ''' <summary>
-    ''' Opens the scheduler's property pages for every task whose name contains the shortened name.
-    ''' This covers both the log-off task and its "_text" task.
+    ''' Opens the scheduler's property pages for the tasks named after the shortened name: the log-off
+    ''' task and its "_text" task. taskFound tells whether any was found.
     ''' </summary>
     Public Sub getPropPages(ByVal inUserName As String, ByVal inXPFullName As String)
         Dim lCounter As Integer
@@ -511,15 +511,14 @@ ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inH
                 End If
             End If
 
+            taskFound = False
             For lCounter = 0 To fullList.Length - 1
-                ' This is a substring test without the extension, unlike the exact match in
-                ' editTask and deleteTask.
-                If fullList(lCounter).Contains(revisedName) Then
+                ' An exact match, as in editTask and deleteTask, so that another account's task
+                ' whose name starts the same is left alone.
+                If UCase(fullList(lCounter)) = UCase(revisedName & ".job") Or UCase(fullList(lCounter)) = UCase(revisedName & "_text.job") Then
                     Dim lTask As TaskScheduler.Task = lSTS.OpenTask(fullList(lCounter))
                     lTask.DisplayForEdit()
                     taskFound = True
-                Else
-                    taskFound = False
                 End If
             Next
         End If

@@ -165,7 +165,7 @@ Public Class cls_ModifyUserAcct
                 blnProbModifyingAcct = True
             Else
                 MsgBox("Problem modifying " & Me.CurUser & "'s account. See logs.")
-                blnProbModifyingAcct = True
+                blnProbModifyingAcct = False
                 Exit Sub
             End If
             clsLogger.writeLine("Removing USER group:" & cmdString)
@@ -230,6 +230,7 @@ Public Class cls_ModifyUserAcct
         Else
             clsLogger.writeLine("Failed. Problem reading from HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\Winlogon in registry.")
         End If
+        If skCurrentUser IsNot Nothing Then skCurrentUser.Close()
         Return Nothing
     End Function
 

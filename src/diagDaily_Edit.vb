@@ -118,8 +118,9 @@ Public Class diagDaily_Edit
                 o.getPropPages(sParentUser, sUsername)
                 o = Nothing
             Catch ex As Exception
+                MsgBox("Can't load the Scheduled Tasks for " & currentUserSel & "'s shutdown task. See logs.")
                 clsLogger.writeLine("Can't load standard windows prop pages for " & _
-                                    currentUserSel & "'s shutdown task. There was a problem.")
+                                    currentUserSel & "'s shutdown task. There was a problem: " & ex.Message)
             End Try
         End If
     End Sub

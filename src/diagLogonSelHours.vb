@@ -227,7 +227,7 @@ Public Class diagLogonSelHours
         lWBase = "W,"
         lThBase = "Th,"
         lFBase = "F,"
-        lSaBase = "S,"
+        lSaBase = "Sa,"
         Dim lBatchFileIn As String = Nothing
         Dim lObjCommand As New cls_ModifyUserAcct
 
@@ -249,11 +249,13 @@ Public Class diagLogonSelHours
             If lIsAll24_5Sunday = False Then
                 For x = 0 To lSu.Count - 1
                     ' Even indexes are range starts and odd indexes are ends, and a "1.00:00:00"
-                    ' end becomes "00:00". Example: 08:00:00, 12:00:00, 14:00:00, 16:00:00 give
-                    ' "Su,08:00:00-12:00:00;Su,14:00:00-16:00:00".
+                    ' end becomes "00:00". The seconds are cut off, as net user takes hh:mm.
+                    ' Example: 08:00:00, 12:00:00, 14:00:00, 16:00:00 give
+                    ' "Su,08:00-12:00;Su,14:00-16:00".
                     If lSu(x) = "1.00:00:00" Then
                         lSu(x) = "00:00"
                     End If
+                    lSu(x) = lSu(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lSuBase = lSuBase + lSu(x) + "-"
                     Else
@@ -279,6 +281,7 @@ Public Class diagLogonSelHours
                     If lM(x) = "1.00:00:00" Then
                         lM(x) = "00:00"
                     End If
+                    lM(x) = lM(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lMBase = lMBase + lM(x) + "-"
                     Else
@@ -304,6 +307,7 @@ Public Class diagLogonSelHours
                     If lT(x) = "1.00:00:00" Then
                         lT(x) = "00:00"
                     End If
+                    lT(x) = lT(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lTBase = lTBase + lT(x) + "-"
                     Else
@@ -330,6 +334,7 @@ Public Class diagLogonSelHours
                     If lW(x) = "1.00:00:00" Then
                         lW(x) = "00:00"
                     End If
+                    lW(x) = lW(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lWBase = lWBase + lW(x) + "-"
                     Else
@@ -356,6 +361,7 @@ Public Class diagLogonSelHours
                     If lTh(x) = "1.00:00:00" Then
                         lTh(x) = "00:00"
                     End If
+                    lTh(x) = lTh(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lThBase = lThBase + lTh(x) + "-"
                     Else
@@ -381,6 +387,7 @@ Public Class diagLogonSelHours
                     If lF(x) = "1.00:00:00" Then
                         lF(x) = "00:00"
                     End If
+                    lF(x) = lF(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lFBase = lFBase + lF(x) + "-"
                     Else
@@ -406,13 +413,14 @@ Public Class diagLogonSelHours
                     If lS(x) = "1.00:00:00" Then
                         lS(x) = "00:00"
                     End If
+                    lS(x) = lS(x).Substring(0, 5)
                     If IsEven(x) = True Then
                         lSaBase = lSaBase + lS(x) + "-"
                     Else
                         If x = lS.Count - 1 Then
                             lSaBase = lSaBase + lS(x)
                         Else
-                            lSaBase = lSaBase + lS(x) + ";S,"
+                            lSaBase = lSaBase + lS(x) + ";Sa,"
                         End If
 
                     End If

@@ -26,6 +26,7 @@ Public Class diagShutdownGUI
         txtTime.Text = "Time before shutdown: " & secPassed
         ' The message box blocks this handler, so the script starts only after it is dismissed.
         If secPassed = 0 Then
+            Timer1.Enabled = False
             MsgBox("shutdown now")
             Shell("""C:\program files\PC Sitter\run_shutdown.bat """, AppWinStyle.Hide)
             Me.Close()

@@ -80,13 +80,8 @@ Public Class frmHelpMain
         Dim name As String = selectedName()
         Dim fullName As String = selectedFullName()
         Dim file As String = CurDir() & "\" & name & "_logon.htm"
-        ' An empty full name would match every event, so the account name stands in for it.
-        Dim evtFullName As String = fullName
-        If evtFullName = "" Then
-            evtFullName = name
-        End If
         Dim evtLog As New clsEventLog
-        Dim events As ArrayList = evtLog.getEventLog(name, evtFullName)
+        Dim events As ArrayList = evtLog.getEventLog(name, fullName)
         Dim html As New clsHTMLGenEvtLog
         html.writeFile(name, fullName, file, events)
         openFile(file)

@@ -4,12 +4,15 @@
 Public Class frmPanelLayout
     Private myCellCount As Integer
     ''' <summary>
-    ''' Call this before setting CellCount again, because the setter appends styles and controls
-    ''' without clearing them.
+    ''' Call this before setting CellCount again, because the setter appends controls without
+    ''' clearing them. The removed buttons are disposed.
     ''' </summary>
     Public Sub Reset()
         TableLayoutPanel1.RowStyles.Clear()
         TableLayoutPanel1.ColumnStyles.Clear()
+        Do While TableLayoutPanel1.Controls.Count > 0
+            TableLayoutPanel1.Controls(0).Dispose()
+        Loop
         TableLayoutPanel1.Controls.Clear()
     End Sub
 
@@ -41,7 +44,9 @@ Public Class frmPanelLayout
             TableLayoutPanel1.ColumnCount = colCount
 
 
-            'make all the cells the same width and height 
+            'make all the cells the same width and height, in place of any styles there before
+            TableLayoutPanel1.ColumnStyles.Clear()
+            TableLayoutPanel1.RowStyles.Clear()
             For col = 0 To colCount - 1
                 ' Equal percentages, e.g. 3 columns at 33.3% each.
                 TableLayoutPanel1.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100.0 / colCount))

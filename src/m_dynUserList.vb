@@ -441,14 +441,18 @@ Public Module m_dynUserList
                         End If
                     Loop
                     sr.Close()
+                    getFile = True
                 Else
 
                 End If
             Else  ' Create the user file via a "net user %name%" command
 
                 m_systemHours.getSystemUserHours(cmd)
-                ' The second call reads the file that the net user command has just written.
-                getFile(inFile, inObject)
+                ' The second call reads the file that the net user command has just written; when
+                ' the command wrote none, there is nothing to read and the result stays False.
+                If File.Exists(inFile) = True Then
+                    getFile = getFile(inFile, inObject)
+                End If
 
             End If
         Catch ex As System.Exception
@@ -476,9 +480,9 @@ Public Module m_dynUserList
 
         For x = 0 To tempArray.Count - 1
 
-            ' The match uses Contains, so several tasks can share the prefix, and the last one
-            ' found sets the frequency.
-            If tempArray(CInt(x)).ToString.Contains(tempTaskName) Then
+            ' The log-off task and its "_text" task match, not another account's task whose name
+            ' starts the same; the last one found sets the frequency.
+            If UCase(tempArray(CInt(x)).ToString) = UCase(tempTaskName & ".job") Or UCase(tempArray(CInt(x)).ToString) = UCase(tempTaskName & "_text.job") Then
                 task.getSettings(CStr(tempArray(CInt(x))))
                 tempFreq = task.freq
                 foundTask = True

@@ -105,6 +105,8 @@ Module m_runBatch_old
                     End While
 
                     objStreamReader.Close()
+                    ' The hours read are handed on to the per-day arrays.
+                    setLogonHours(arrlst)
 
                 End If
 
@@ -134,14 +136,14 @@ Module m_runBatch_old
     ''' each day name found replaces that day's array, so a later entry for the same day wins.
     ''' </summary>
     Private Sub setLogonHours(ByVal inArrayList As Object)
-        Dim currStr() As String = Nothing
-        Dim monHours() As String = Nothing
-        Dim tuesHours() As String = Nothing
-        Dim wedHours() As String = Nothing
-        Dim thursHours() As String = Nothing
-        Dim friHours() As String = Nothing
-        Dim satHours() As String = Nothing
-        Dim allHours As String = Nothing
+        sunHours = Nothing
+        monHours = Nothing
+        tuesHours = Nothing
+        wedHours = Nothing
+        thursHours = Nothing
+        friHours = Nothing
+        satHours = Nothing
+        allHours = Nothing
         Dim hoursArrlst As ArrayList = Nothing
 
         For i As Object = 0 To inArrayList.Count - 1
@@ -153,7 +155,7 @@ Module m_runBatch_old
             Else
 
                 If InStr(inArrayList(i), "Sunday") Then
-                    currStr = inArrayList(i).Split("|")
+                    sunHours = inArrayList(i).Split("|")
                 End If
 
                 If InStr(inArrayList(i), "Monday") Then

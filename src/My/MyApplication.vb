@@ -156,6 +156,7 @@ Namespace My
                 Else
                     log.writeLine("Failed. Problem reading from HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Control\Lsa in registry.")
                 End If
+                If myRegistryKey IsNot Nothing Then myRegistryKey.Close()
 
             Catch ex As Exception
                 log.writeLine("Problem editing password key in regsitry: " & ex.Message)

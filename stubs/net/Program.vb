@@ -128,8 +128,8 @@ Module Program
 
     ''' <summary>
     ''' Reads a /time: value into 7 x 24 allowed flags: "all", "" (no hours), or DAY,FROM-TO ranges
-    ''' joined by ";" with days Su M T W Th F S (or Sa) and whole hours hh:mm or hh:mm:ss, where an
-    ''' end of 00:00 is midnight at the end of the day. "M,08:00-12:00" allows Monday 8 to 12.
+    ''' joined by ";" with days Su M T W Th F Sa and whole hours hh:mm, where an end of 00:00 is
+    ''' midnight at the end of the day. "M,08:00-12:00" allows Monday 8 to 12.
     ''' </summary>
     Private Function ParseHours(ByVal spec As String) As Boolean()
         Dim hours(167) As Boolean
@@ -143,8 +143,7 @@ Module Program
             If part.Trim = "" Then Continue For
             Dim dayAndTimes = part.Split(","c)
             If dayAndTimes.Length <> 2 Then Throw BadTime(spec)
-            Dim day = Array.IndexOf({"su", "m", "t", "w", "th", "f", "s"}, dayAndTimes(0).Trim.ToLowerInvariant)
-            If dayAndTimes(0).Trim.Equals("sa", StringComparison.OrdinalIgnoreCase) Then day = 6
+            Dim day = Array.IndexOf({"su", "m", "t", "w", "th", "f", "sa"}, dayAndTimes(0).Trim.ToLowerInvariant)
             Dim times = dayAndTimes(1).Split("-"c)
             If day < 0 Or times.Length <> 2 Then Throw BadTime(spec)
             Dim fromHour = ParseHour(times(0), spec)
@@ -161,10 +160,7 @@ Module Program
     Private Function ParseHour(ByVal text As String, ByVal spec As String) As Integer
         Dim parts = text.Trim.Split(":"c)
         Dim hour As Integer
-        If parts.Length < 2 Or parts.Length > 3 OrElse Not Integer.TryParse(parts(0), hour) OrElse hour > 23 Then Throw BadTime(spec)
-        For i = 1 To parts.Length - 1
-            If parts(i) <> "00" Then Throw BadTime(spec)
-        Next
+        If parts.Length <> 2 OrElse Not Integer.TryParse(parts(0), hour) OrElse hour > 23 OrElse parts(1) <> "00" Then Throw BadTime(spec)
         Return hour
     End Function
 
