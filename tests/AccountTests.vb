@@ -45,7 +45,7 @@ Public Class AccountTests
     Public Sub GeneratedBatchFileGivesTheAccountFileThatReadFileTakesApart()
         Using m As New Machine
             m.AddAccount("kid", "Kid Account", limited:=True)
-            Call New clsMakeBatchs().makeFiles()
+            Assert.True(New clsMakeBatchs().makeFiles())
             Dim settings As New clsSettingsFile
             Assert.True(settings.openFile("kid.txt", "kid"))
             settings.readFile()
@@ -56,6 +56,26 @@ Public Class AccountTests
             Assert.Equal("Never", settings.LastLogon)
             Assert.Equal("All", settings.LogonHrsAllowed(0))
             Assert.Equal("Users", settings.GroupsBelong)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReadFileTakesHyphensAfternoonTimesSeveralHoursAndGroups()
+        Using m As New Machine
+            m.AddAccount("kid", "Mary-Jane", limited:=True)
+            m.Net("localgroup Administrators kid /add")
+            m.Net("user kid /time:M,08:00-12:00;W,14:00-16:00")
+            Dim sam = Path.Combine(m.WinDir, "system32", "config", "SAM")
+            File.WriteAllText(sam, Text.RegularExpressions.Regex.Replace(File.ReadAllText(sam), "(user\tkid\t[^\t]*\t[^\t]*\t)[^\t]*", "${1}2026-12-16T15:30:00"))
+            Call New clsMakeBatchs().makeFiles()
+            Dim settings As New clsSettingsFile
+            Assert.True(settings.openFile("kid.txt", "kid"))
+            settings.readFile()
+            settings.closeFile()
+            Assert.Equal("Mary-Jane", settings.FullName)
+            Assert.EndsWith("3:30:00 PM", settings.PwLastSet)
+            Assert.Equal({"Monday 8:00 AM - 12:00 PM", "Wednesday 2:00 PM - 4:00 PM"}, settings.LogonHrsAllowed.Cast(Of String)())
+            Assert.Equal("Administrators, Users", settings.GroupsBelong)
         End Using
     End Sub
 End Class

@@ -57,6 +57,9 @@ Public Class AdminTests
             m.AddAccount("kid", "Kid Account", limited:=True)
             Call New clsMakeBatchs().makeFiles()
             Call New clsTasks().createTask("kid", Nothing, "Daily", Today, #5:00:00 PM#, True)
+            ' A task whose name starts the same, that ran after kid's never did.
+            Call New clsTasks().createTask("kiddo", Nothing, "Daily", Today, #6:00:00 PM#, True)
+            File.AppendAllText(Path.Combine(m.WinDir, "Tasks", "PCSit_kiddo.job"), "MostRecentRunTime=2026-12-15 18:00:00" & vbLf)
             Dim writer = My.MyProject.Forms.frmHelpMain
             writer.Show()
             Machine.ClickRow(writer, "ReportUserListBox", "kid")
@@ -69,6 +72,7 @@ Public Class AdminTests
             Assert.Contains("Report For KID", html)
             Assert.Contains("At 5:00 PM every day", html)
             Assert.Contains("Never", html)
+            Assert.Contains("Successfull Shutdown", html)
             Assert.Equal(report, m.ExplorerLog())
         End Using
     End Sub
@@ -76,9 +80,9 @@ Public Class AdminTests
     <Fact>
     Public Sub ReportWriterWritesTheAccountsLogonEvents()
         Using m As New Machine
-            m.AddAccount("kid", "Kid Account", limited:=True)
+            m.AddAccount("kid", "", limited:=True)
             Diagnostics.EventLog.CreateEventSource(New Diagnostics.EventSourceCreationData("Winlogon", "Security"))
-            Diagnostics.EventLog.WriteEntry("Winlogon", "Successful Logon:" & vbLf & "User Name: kid" & vbLf & "Logon Type: 2", Diagnostics.EventLogEntryType.SuccessAudit, 528)
+            Diagnostics.EventLog.WriteEntry("Winlogon", "Successful Logon:" & vbLf & "User Name: kid" & vbLf & "Workstation Name: <b>PC1</b>", Diagnostics.EventLogEntryType.SuccessAudit, 528)
             Diagnostics.EventLog.WriteEntry("Winlogon", "Successful Logon:" & vbLf & "User Name: bob" & vbLf & "Logon Type: 2", Diagnostics.EventLogEntryType.SuccessAudit, 528)
             Diagnostics.EventLog.WriteEntry("Winlogon", "User Logoff:" & vbLf & "User Name: kid" & vbLf & "Logon Type: 2", Diagnostics.EventLogEntryType.SuccessAudit, 538)
             Dim writer = My.MyProject.Forms.frmHelpMain
@@ -89,6 +93,7 @@ Public Class AdminTests
             Assert.Contains("Successful Logon", html)
             Assert.Contains("User Logoff", html)
             Assert.DoesNotContain("bob", html)
+            Assert.Contains("&lt;b&gt;PC1&lt;/b&gt;", html)
             Assert.Equal(m.Install & "\kid_logon.htm", m.ExplorerLog())
         End Using
     End Sub

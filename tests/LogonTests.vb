@@ -34,11 +34,13 @@ Public Class LogonTests
             Assert.Equal({"Hours Saved."}, SaveHours(Sub(h)
                                                           Mark(h, 1, 8, 11)
                                                           Mark(h, 2, 0, 23)
+                                                          Mark(h, 6, 9, 9)
                                                       End Sub))
             Dim shown = m.Net("user kid")
             Assert.Contains("Logon hours allowed          Monday 8:00 AM - 12:00 PM", shown)
             Assert.Contains("Tuesday 12:00 AM - 12:00 AM", shown)
             Assert.DoesNotContain("Wednesday", shown)
+            Assert.Contains("Saturday 9:00 AM - 10:00 AM", shown)
 
             Dim texts = SaveHours(Sub(h)
                                   End Sub, DialogResult.Yes)

@@ -39,6 +39,28 @@ Public Class ShutdownTests
     End Sub
 
     <Fact>
+    Public Sub AdvancedShowsTheAccountsTasksAndTellsTheyWereFound()
+        Using m As New Machine
+            Dim tasks As New clsTasks
+            tasks.createTask("kid", Nothing, "Daily", Day, #5:00:00 PM#, True)
+            tasks.createTask("zed", Nothing, "Daily", Day, #5:00:00 PM#, True)
+            Dim shown As New List(Of String)
+            Using closer As New Timer With {.Interval = 50}
+                AddHandler closer.Tick, Sub()
+                                            For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(d) d.Modal AndAlso Not shown.Contains(d.Text)).ToList()
+                                                shown.Add(f.Text)
+                                                f.Close()
+                                            Next
+                                        End Sub
+                closer.Start()
+                tasks.getPropPages("kid", Nothing)
+            End Using
+            Assert.Equal({"PCSit_kid"}, shown)
+            Assert.True(tasks.taskFound)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LongAccountNamesAreShortenedAlikeEverywhere()
         Using m As New Machine
             Dim tasks As New clsTasks

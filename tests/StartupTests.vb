@@ -26,6 +26,27 @@ Public Class StartupTests
                 Assert.True(File.Exists("kid.txt"))
                 Assert.Equal("This user can login anytime." & vbLf, box.Text)
             End Using
+            Using box As New TextBox With {.Name = "txtHours"}
+                ' No folder of that name, so the command writes no file.
+                Assert.False(m_dynUserList.getFile("nofolder\kid.txt", box))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OldGetFileHandsTheHoursToTheDayArrays()
+        Using m As New Machine
+            m.AddAccount("kid", "Kid Account", limited:=True)
+            m.Net("user kid /time:Su,16:00-20:00")
+            m.AddAccount("bob", "Bob Builder")
+            Using box As New TextBox With {.Name = "txtHours"}
+                m_runBatch_old.getFile("kid.txt", box)
+                Assert.Equal({"Sunday", "4", "PM", "-", "8", "PM"}, m_runBatch_old.getSunHours())
+            End Using
+            Using box As New TextBox With {.Name = "txtHours"}
+                m_runBatch_old.getFile("bob.txt", box)
+                Assert.Equal("All Hours Allowed. No Limitations", m_runBatch_old.getAllHours())
+            End Using
         End Using
     End Sub
 
@@ -82,6 +103,7 @@ Public Class StartupTests
             Assert.Equal(4, layout.TableLayoutPanel1.RowCount)
             Assert.Equal(10, layout.TableLayoutPanel1.Controls.Count)
             Assert.Equal(New TableLayoutPanelCellPosition(1, 2), layout.TableLayoutPanel1.GetCellPosition(layout.TableLayoutPanel1.Controls("ButtonNumber7")))
+            Assert.Equal(Enumerable.Repeat(CSng(100 / 3), 3), layout.TableLayoutPanel1.ColumnStyles.Cast(Of ColumnStyle)().Select(Function(s) s.Width))
         End Using
     End Sub
 
