@@ -122,11 +122,12 @@ Public Class clsHTMLGen
             '//look up the user's tasks in the dynamic list (user scope task)
             If My.Settings.osName = "XP Home" Then
                 userPartTask = inUserTag.Replace(" ", "")
-                ' Every "New" in the task list text is replaced, not just a whole entry.
-                htmlWriter.WriteLine(m_dynUserList.getUserTasks(userPartTask).Replace("New", "None Scheduled"))
+                ' Every "New" in the task list text is replaced, not just a whole entry. The name
+                ' goes with its spaces, as the tasks were named from it.
+                htmlWriter.WriteLine(m_dynUserList.getUserTasks(inUserTag).Replace("New", "None Scheduled"))
             Else
                 userPartTask = inUser.Replace(" ", "")
-                htmlWriter.WriteLine(m_dynUserList.getUserTasks(userPartTask).Replace("New", "None Scheduled"))
+                htmlWriter.WriteLine(m_dynUserList.getUserTasks(inUser).Replace("New", "None Scheduled"))
             End If
 
             htmlWriter.WriteLine("</TD></TR>")
