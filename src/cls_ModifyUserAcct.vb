@@ -101,7 +101,7 @@ Public Class cls_ModifyUserAcct
         Next i
 
         If inMakeAccount Then
-            'j -  add user to group
+            'add user to group
             cmdString = "net localgroup " & NewGroup & " /ADD """ & Me.CurUser & """"
             'run shell here
             clsLogger.writeLine("Addding the USER group:" & cmdString)
@@ -130,7 +130,7 @@ Public Class cls_ModifyUserAcct
             enableCDBurning()
         Else
             'we are not making account
-            '    k -  remove Tasks scheduled to run from Task Scheduler for this user.
+            'remove Tasks scheduled to run from Task Scheduler for this user.
 
             'remove task from clsTasks.vb 
             Dim clsTasks As New clsTasks
@@ -144,7 +144,7 @@ Public Class cls_ModifyUserAcct
             clsTasks2 = Nothing
 
 
-            'a - give current user back admin privs.
+            'give current user back admin privs.
             clsLogger.writeLine("Remove user group to current user account")
             ' Administrators is added before Users is removed. If the add fails, the account stays
             ' in Users and can still log on.
@@ -158,7 +158,7 @@ Public Class cls_ModifyUserAcct
                 Exit Sub
             End If
 
-            'c - remove User from USERS group
+            'remove User from USERS group
             cmdString = "net localgroup USERS /delete """ & Me.CurUser & """"
             'run shell here
             If runBatchCommands(cmdString) Then
@@ -170,7 +170,7 @@ Public Class cls_ModifyUserAcct
             End If
             clsLogger.writeLine("Removing USER group:" & cmdString)
 
-            '    d -  remove NEW comment to user 
+            'remove NEW comment to user 
             NewComment = Nothing
             cmdString = "net user """ & Me.CurUser & """ /COMMENT:""" & NewComment & """"
             'run shell here
@@ -183,7 +183,7 @@ Public Class cls_ModifyUserAcct
                 Exit Sub
             End If
 
-            'f -  remove Hour Limitations from user account.
+            'remove Hour Limitations from user account.
             cmdString = "net user """ & Me.CurUser & """ /time:all"
             'run shell here
             clsLogger.writeLine("Removing PC Sitter limiations. Retoring All hours:" & cmdString)

@@ -469,7 +469,7 @@ Public Module m_dynUserList
         Dim tempFreq = Nothing
         Dim foundTask As Boolean = False
 
-        '/ V1.2 to try and fix long taskNames problem
+        ' To fix the long taskNames problem
         Dim tempTaskName = "PCSit_" & inUser.Replace(" ", "")
         ' "PCSit_" is already 6 characters, so any name longer than 4 characters without spaces is
         ' cut to a third of its original length. For example, "Kid Account" is 11 long, and

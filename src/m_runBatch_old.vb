@@ -38,14 +38,13 @@ Module m_runBatch_old
 
         Try
 
-            '' 1.
             ' Is file already there?
             If System.IO.File.Exists(txtFileName) = True Then
 
                 ' This is read before the empty check, so getFileData gives the report's date even
                 ' when the control is left unchanged.
                 setFileData(inFileName)
-                '' 3. Enter the new data into the object.
+                ' Enter the new data into the object.
                 If inObject.Text = Nothing Then
                     ' In VB an empty Text equals Nothing, so a control that already holds text is
                     ' not read into again.
@@ -79,7 +78,6 @@ Module m_runBatch_old
                                 ' get rid of all the ones we do not care about.
                                 sLine = Trim(sLine.Substring(slashPos))
 
-                                ' 2. 
                                 ' format and display "clean" information
                                 Dim temp = sLine.Replace(" ", "|")
 
@@ -110,7 +108,7 @@ Module m_runBatch_old
 
                 End If
 
-            Else  '' 2. Get a new txt file.
+            Else  ' Get a new txt file.
                 Dim batFilePath As String = "net user " + sFirstPart + " > " + txtFileName
 
                 Call getSystemUserHours(batFilePath)

@@ -97,13 +97,13 @@ Namespace My
                             End If
                         Else
                             log.writeLine("Shutdown batch files don't exist. Could not restore them. Contact PC Sitter Support with this message. Your system drive is " & drive)
-                            If SplashScreen IsNot Nothing Then SplashScreen.Close() 'Don't want splash screen blocking out new message (below) Pri 1.
+                            If SplashScreen IsNot Nothing Then SplashScreen.Close() 'Don't want splash screen blocking out new message (below).
                             MsgBox("Shutdown batch files don't exist. Could not restore them. Contact PC Sitter Support with this message." & vbLf & vbLf & "Your system drive is '" & drive & "'.", MsgBoxStyle.Critical, "PC Sitter Shutdown Problem")
                         End If
                         makeBatchObj = Nothing
                     End If
                 Else
-                    If SplashScreen IsNot Nothing Then SplashScreen.Close() 'Don't want splash screen blocking out new message. Pri 1.
+                    If SplashScreen IsNot Nothing Then SplashScreen.Close() 'Don't want splash screen blocking out new message.
                     MsgBox("Problem retrieving your system drive. See logs.")
                     log.writeLine("Problem retrieving your system drive." & vbLf & ChrW(1) & "Your shutdowns may not run.")
                 End If
