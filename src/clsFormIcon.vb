@@ -1,9 +1,8 @@
 Public Class clsFormIcon
 
     Sub New(ByVal inForm As System.Windows.Forms.Form, ByVal inLogger As Object)
-        ' iconPath is not used. Only the Resources subfolder is tried, and a missing or unreadable
-        ' file leaves the form's default icon.
-        Dim iconPath As System.Uri = New System.Uri(Application.StartupPath & "\Clock.ico")
+        ' Only the Resources subfolder is tried, and a missing or unreadable file leaves the form's
+        ' default icon.
         Dim iconString As String = Application.StartupPath & "\Resources\Clock.ico"
         Try
             Dim iconMaker As New System.Drawing.Icon(iconString)

@@ -12,26 +12,19 @@ Public Class clsHTMLGenEvtLog
     ''' </summary>
     Public Function writeFile(ByVal inUser As String, ByVal inUserTag As String, ByVal inFileName As String, ByVal inLogData As ArrayList) As Boolean
         'Private Declarations
-        Dim combCarrier As ArrayList
-        Dim buildArrays As ArrayList
-        Dim tabHeads As ArrayList
         ' FileMode.Create empties an existing file, so the seek to the end below leaves the write
         ' position at zero.
         Dim fs As New FileStream(inFileName, FileMode.Create, FileAccess.Write)
         Dim fw As StreamWriter
         Dim watermarkFolder = System.Windows.Forms.Application.StartupPath + "\Resources\pc_sitter_watermark.gif"
-        Dim myUrl, mUrl, wcPath, idVal, myLogString As Object
+        Dim mUrl, wcPath, idVal As Object
         Dim myLine As Object
         Dim i As Object
 
         Dim tmpBoolean As Boolean
 
         idVal = Nothing
-        myLogString = Nothing
         wcPath = Nothing
-        combCarrier = New ArrayList
-        buildArrays = New ArrayList
-        tabHeads = New ArrayList
         fw = New StreamWriter(fs)
         fw.BaseStream.Seek(0, SeekOrigin.End)
         fw.WriteLine("<HTML>")
@@ -123,7 +116,6 @@ Public Class clsHTMLGenEvtLog
             fw.WriteLine("<TBODY bgcolor='#7FAAC9'>" & vbTab)
 
             mUrl = 0
-            myUrl = False
 
             For i = 0 To inLogData.Count - 1
 

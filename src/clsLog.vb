@@ -26,7 +26,6 @@ Public Class clsLog
         Dim i
         Dim x = clsLg.getLocation()
         Dim loc As String = Nothing
-        Dim pth As String = Nothing
         parts = Split(x, IO.Path.DirectorySeparatorChar)
 
         ' Joins every part except the last, giving the folder of the log file: "C:\a\b\app.log"
@@ -41,9 +40,7 @@ Public Class clsLog
             End If
         Next
 
-        pth = parts(parts.Length - 1)
-        Dim retVal
-        retVal = Shell("explorer """ & loc & """", vbNormalFocus)
+        Shell("explorer """ & loc & """", vbNormalFocus)
     End Sub
 
 
@@ -53,7 +50,6 @@ Public Class clsLog
         Dim i
         Dim x = clsLg.getLocation()
         Dim loc As String = Nothing
-        Dim pth As String = Nothing
         parts = Split(x, "\")
 
         For i = 0 To parts.Length - 1
@@ -65,9 +61,7 @@ Public Class clsLog
                 End If
             End If
         Next
-        pth = parts(parts.Length - 1)
 
-        Dim retVal
         Dim sysSi As New clsSystemInfo
         Dim sysDrive = sysSi.getSystemDrive
         Dim pth1 As String
@@ -75,7 +69,7 @@ Public Class clsLog
         ' An empty drive letter shows a message and opens nothing.
         If sysDrive <> "" Then
             pth1 = sysDrive & ":\WINDOWS\SchedLgU.Txt"
-            retVal = Shell("explorer """ & pth1 & """", vbNormalFocus)
+            Shell("explorer """ & pth1 & """", vbNormalFocus)
         Else
             MsgBox("Problem accessing your system drive: " & sysDrive, MsgBoxStyle.Critical, "PC Sitter Windows Shutdown Logs")
         End If

@@ -76,7 +76,6 @@ Public Class clsSettingsFile
         'read output file from net user username, populate values and clean up data as appropriate
         Dim tempArray As New ArrayList
         Dim tempBufArray() As String = Nothing
-        Dim i As Integer = 0
         Dim strLine As String
         Dim strValue As Object
         Dim startDateSec As Object
@@ -154,9 +153,7 @@ Public Class clsSettingsFile
                     'add contents to a temp array for processing - pull out results and assign to variables in array for display in UI
                 Else
                     'date variables
-                    Dim pwLast As Date = Nothing
                     Dim lastLog As Date = Nothing
-                    Dim lastLogParsed As String = Nothing
 
                     If strLine.Contains("Password last set") Or strLine.Contains("Last logon") _
                     Or strLine.Contains("Comments") Or strLine.Contains("Password expires") Then

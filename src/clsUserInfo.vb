@@ -32,8 +32,6 @@ Public Class clsUserInfo
         Dim pvc As PropertyValueCollection
         Dim groupName As String = Nothing
         Dim userName As DirectoryEntry = Nothing
-        Dim userSid As Object
-        Dim userGroups As Object
         Dim allUsers As ArrayList = Nothing
         myComputer = New DirectoryEntry("WinNT://" & inMachineName)
         group = New DirectoryEntry
@@ -139,7 +137,6 @@ leave:
         Dim pe As IEnumerator
         Dim schemaclassname As String = Nothing
         Dim name As String = Nothing
-        Dim thisGroup
 
         myComputer = New DirectoryEntry("WinNT://" & inMachineName)
         group = New DirectoryEntry

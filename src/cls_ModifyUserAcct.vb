@@ -207,7 +207,6 @@ Public Class cls_ModifyUserAcct
         Dim clsReg As New clsRegistry
         Dim topKeyString As Object = "allocatedasd"
         Dim regKey As Object = "Winlogon"
-        Dim newValue As Object = "0"
         Dim skCurrentUser As Microsoft.Win32.RegistryKey
         Dim blnValueWritten
         Dim readValue

@@ -19,9 +19,6 @@ Public Class diagDaily_Edit
 
         Dim task As Object
 
-        Dim objTaskStartTime = Nothing
-        Dim objTaskStartDate = Nothing
-
         Dim objSchedule As New clsTasks
         Dim sUsername As String = Nothing
         Dim sUserToRun As String

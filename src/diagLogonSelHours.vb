@@ -47,14 +47,8 @@ Public Class diagLogonSelHours
             ' targets diagLogonSelUser.currentSelUser.
             lCurrentSelectedUser = diagLogonSelUser.currentSelUser
         End If
-        Const sFromLeft As Integer = 180
-        Const sFromTop As Integer = 15
-
-        Dim showAfterNumLogons As Integer = 200
-        Dim sCount As Integer = 200
 
         lblUser.Text = "Setting Logon Hours for " & lCurrentSelectedUser
-        Dim lLogger As New clsLog
 
     End Sub
 
@@ -101,9 +95,7 @@ Public Class diagLogonSelHours
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim daysOfWeek() As String = {"Su", "M", "T", "W", "Th", "F", "Sa"}
         Dim lCurrentDayBaseList As New ArrayList
-        Dim lCurrentDayAddHrsList As New ArrayList
         ' The day lists are replaced on every save, so a second click does not append to the
         ' previous selection.
         lSu = New ArrayList
@@ -180,7 +172,6 @@ Public Class diagLogonSelHours
     Private Function convertTime(ByVal inTime As String) As String
         Dim lRetVal As String
         Dim lMilStringSplit As Object
-        Dim lSubObj As Object
         Dim lPrevTime As Object
         Dim lReturn As String = Nothing
         Dim lInTimeArray As Object = inTime.Split(":")
@@ -206,10 +197,8 @@ Public Class diagLogonSelHours
     ''' first.
     ''' </summary>
     Private Sub setHoursUS()
-        Dim lSuMsgHasrs, lMMsgHrs, lTMsgHrs, lWMsgHrs, lThMsgHrs, lFMsgHrs, lSaMsgHrs As String
         Dim x As Object
         Dim lRetVal As Object = False
-        Dim lBaseResult As Object
         Dim lValue As Object
         Dim lIsAll24_5Sunday, lIsAll24_5Monday, lIsAll24_5Tuesday, lIsAll24_5Wednesday, lIsAll24_5Thursday, lIsAll24_5Friday, lIsAll24_5Saturday As Object
         lIsAll24_5Saturday = False

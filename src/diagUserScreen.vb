@@ -45,7 +45,6 @@ Public Class diagUserScreen
 
         Call createUserList(info, True, shutdownUserListBox, False)
         lblAsterisk.Text = "To configure shutdowns, " & vbLf & " select PC Sitter Account"
-        Dim c As New clsLog
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
@@ -54,11 +53,9 @@ Public Class diagUserScreen
             ' The Edit path is taken when the clicked button's caption contains "Edit"; any other
             ' caption goes on to the frequency step.
             If (sender.text.contains("Edit")) Then
-                Dim shut As New clsTasks()
                 Me.Hide()
                 diagDaily_Edit.Show()
                 diagDaily_Edit.editMode(currentUserSel)
-                shut = Nothing
             Else
                 diagFreqScreen.Show()
                 Me.Hide()

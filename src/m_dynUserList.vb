@@ -17,7 +17,6 @@ Public Module m_dynUserList
                         ByVal inListBox As ListView, ByVal inAllUsers As Boolean) As ArrayList
 
 
-        Dim returnThese As ArrayList = Nothing
         Dim x, itemLST As Object
         Dim tempUserList, tempFullNameList, tempDescList As ArrayList
 
@@ -141,7 +140,6 @@ Public Module m_dynUserList
         ' have it removed.
         Dim selectedUser = Nothing
         Dim selectedUser2 = Nothing
-        Dim showButtons As Object = Nothing
         Dim xpHomeSelUser As Object = Nothing
         Dim parent As Object
         Dim xpHome = False
@@ -251,9 +249,6 @@ Public Module m_dynUserList
 
         If sender.name.ToString.Equals("LogonUserListBox") = True Then
 
-            Dim myTime = Now()
-            Dim t As TimeSpan = myTime.TimeOfDay
-            Dim second As Object = t.Seconds
             Dim mySettings As New clsSettingsFile
 
             diagLogonSelUser.xpHomeSelUser = CStr(xpHomeSelUser)
@@ -341,11 +336,9 @@ Public Module m_dynUserList
 
     Private Sub setHours(ByVal inHours As Object)
 
-        Dim myArray, numArray, times As Array
+        Dim myArray As Array
         Dim returnArray As New ArrayList
         Dim u As Object
-        Dim secondArray As New ArrayList
-        times = Nothing
 
 
         ' Empty pieces are skipped, so "a--b" yields "a" and "b".
@@ -362,7 +355,6 @@ Public Module m_dynUserList
 
     Public Sub createOptionButtons(ByVal inUserAcct As Management.ManagementObject, ByVal inObj As Management.ManagementObjectSearcher)
 
-        Dim count As Object = 0
         Dim name As String, objItem
         For Each objItem In inObj.Get
 
@@ -383,7 +375,6 @@ Public Module m_dynUserList
         Dim inFile As String
         inFile = inFileName
         Dim logonHrs = New ArrayList
-        Dim x As Integer = 0
 
         Dim objType = inObject.Name
 

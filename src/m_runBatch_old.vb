@@ -226,8 +226,6 @@ Module m_runBatch_old
     ''' </summary>
     Public Function getSunHours() As String()
 
-        Dim iSun As Object
-        Dim sSun() As String
         Try
 
             setTabControls()

@@ -130,7 +130,6 @@ Namespace My
                 Dim myRegistryKey As Microsoft.Win32.RegistryKey
                 Dim limitblankpassworduse As String = "limitblankpassworduse"
                 Dim subkey As String = "Lsa"
-                Dim myNewSubKey As String = "1"
                 Dim blankPWKeyValue As Object = ""
                 'Must open with write capability.
                 myRegistryKey = myClsReg.HKeyLocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\", True)
