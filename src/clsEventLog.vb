@@ -11,7 +11,7 @@ Public Class clsEventLog
         Dim logCtTotal = 0
         Dim logHOurs
 
-        Dim evlog As New System.Diagnostics.EventLog
+        Dim evlog As System.Diagnostics.EventLog
         Dim evArr = EventLog.GetEventLogs
         Dim i, ii, num
 

@@ -2,7 +2,7 @@ Imports System
 
 Class clsGroupInfo
     Public Function getGroups(ByVal inClass As clsUserInfo, ByVal inMachineName As String, ByVal inUserName As String) As ArrayList
-        Dim usersInGroup As New Collection
+        Dim usersInGroup As Collection
         Dim groups As ArrayList = inClass.GroupList
         Dim foundUser As Boolean = False
         Dim foundGroups As New ArrayList

@@ -92,8 +92,7 @@ Public Class clsLog
 
     Public Function getLocation() As String
         ' The path of the file currently in use, which changes daily.
-        Dim loc As String = lLogger.FullLogFileName
-        Return loc
+        Return lLogger.FullLogFileName
     End Function
 
 End Class

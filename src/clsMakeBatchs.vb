@@ -41,18 +41,16 @@ Public Class clsMakeBatchs
             swFB.WriteLine("copy Ntrights.exe """ & sysDrive & ":\program files\PC Sitter" & ControlChars.Quote & ControlChars.Lf)
             ' Copies everything in Shutdown\Alert under the startup folder into the same target
             ' folder.
-            swFB.WriteLine("copy " & """" & makeShutdownBat.ToString & "*.*" & """" & " " & """" & sysDrive & ":\program files\PC Sitter" & ControlChars.Quote & ControlChars.Lf)
+            swFB.WriteLine("copy " & """" & makeShutdownBat & "*.*" & """" & " " & """" & sysDrive & ":\program files\PC Sitter" & ControlChars.Quote & ControlChars.Lf)
             swFB.Close()
             Dim fsRT As New FileStream(runStartPage, FileMode.Create, FileAccess.Write)
             Dim swRT As New StreamWriter(fsRT)
-            swRT.BaseStream.Seek(0, SeekOrigin.End)
             swRT.BaseStream.Seek(0, SeekOrigin.End)
             swRT.WriteLine("cd """ & sysDrive & ":\Program Files\PC Sitter" & ControlChars.Quote)
             swRT.WriteLine("start index.hta")
             swRT.Close()
             Dim fsruga As New FileStream(runUserGroups, FileMode.Create, FileAccess.Write)
             Dim swGU As New StreamWriter(fsruga)
-            swGU.BaseStream.Seek(0, SeekOrigin.End)
             swGU.BaseStream.Seek(0, SeekOrigin.End)
             ' > creates or overwrites the list and >> appends, so the groups follow the users in
             ' one file.
@@ -61,7 +59,6 @@ Public Class clsMakeBatchs
             swGU.Close()
             Dim fsFU As New FileStream(getUserBat, FileMode.Create, FileAccess.Write)
             Dim swFU As New StreamWriter(fsFU)
-            swFU.BaseStream.Seek(0, SeekOrigin.End)
             swFU.BaseStream.Seek(0, SeekOrigin.End)
             ' Writes the details of the user named by %1 to a file with that name.
             swFU.WriteLine("net user %1 > %1.txt")

@@ -28,11 +28,10 @@ Public Class clsSettingsFile
 
     Public Function openFile(ByVal inFileName As String, ByVal inUser As String) As Boolean
         'get user info, write out to file, desired file name, given user name and boolean response to indicate successful execution
-        Dim aModAcct As New cls_ModifyUserAcct
+        'set user lists object
+        Dim aModAcct As cls_ModifyUserAcct = m_dynUserList.cls_ModifyUserAcct
         Dim batCommand As String = Nothing
 
-        'set user lists object
-        aModAcct = m_dynUserList.cls_ModifyUserAcct
         'batch file calls utility to write contents of user acct to outputfile
         batCommand = "getuser.bat """ + Replace(inUser, """", "") + """"
 
@@ -42,8 +41,7 @@ Public Class clsSettingsFile
             If File.Exists(inFileName) = True Then
                 ' The reader stays open in fileObject for readFile. The caller must call closeFile
                 ' afterwards.
-                Dim sr As New StreamReader(inFileName)
-                fileObject = sr
+                fileObject = New StreamReader(inFileName)
                 openFile = True
 
             Else

@@ -132,8 +132,7 @@ Public Class clsSystemInfo
 
     Public Function getCurUser() As String
         'get currently logged in user
-        Dim userName As String = Environment.UserName
-        Return userName
+        Return Environment.UserName
 
     End Function
     Public Function getSystemDrive() As String
@@ -141,9 +140,8 @@ Public Class clsSystemInfo
         'get drive from the exe location
         'on mapped network drives this causes code to fail
         Try
-            Dim aArray = Nothing
             'split the string to get the drive letter
-            aArray = Application.ExecutablePath.ToString.Split(":")
+            Dim aArray = Application.ExecutablePath.Split(":")
             Return aArray(0)
         Catch eHD As Exception
             Return ""

@@ -152,8 +152,7 @@ Public Class clsTasks
         Dim revisedName As String
         Dim taskSuccess As Boolean
         Dim lSTS As New ScheduledTasks
-        'Set the default trigger to DAILY
-        Dim lDailyTrigger As New DailyTrigger(inTime.Hour, inTime.Minute)
+        Dim lDailyTrigger As DailyTrigger
         Dim fullTaskNames() As String = lSTS.GetTaskNames
 
         For lCounter = 0 To fullTaskNames.Length - 1
@@ -186,7 +185,7 @@ Public Class clsTasks
            
 
             ' Names are compared in upper case, so the case of the stored name doesn't matter.
-            If UCase(fullTaskNames(lCounter).ToString) = UCase(revisedName) Then
+            If UCase(fullTaskNames(lCounter)) = UCase(revisedName) Then
                 Dim lTask As TaskScheduler.Task = lSTS.OpenTask(fullTaskNames(lCounter))
                 Try
                     If inTrigger.Equals("Daily") Then
@@ -253,7 +252,7 @@ Public Class clsTasks
 
         Dim fullTaskNames() As String = lSTS.GetTaskNames
         For lCounter = 0 To fullTaskNames.Length - 1
-            If UCase(fullTaskNames(lCounter).ToString) = UCase(revisedName) Then
+            If UCase(fullTaskNames(lCounter)) = UCase(revisedName) Then
                 Try
                     Dim result = lSTS.DeleteTask(fullTaskNames(lCounter))
                     If result = True Then
@@ -283,7 +282,6 @@ Public Class clsTasks
     ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inHideTask As Boolean) As Boolean
         Dim lSTS As New ScheduledTasks
         Dim lDailyTrigger As New DailyTrigger(inTime.Hour, inTime.Minute)
-        Dim lFlags As New TaskFlags
         Dim revisedName
         Dim logOffTask As TaskScheduler.Task
         Dim applicationName
@@ -326,7 +324,7 @@ Public Class clsTasks
                 logOffTask.Parameters = inUserName
                 ' A Nothing password together with RunOnlyIfLoggedOn makes the task run only while
                 ' that account is logged on.
-                logOffTask.Flags = lFlags.RunOnlyIfLoggedOn
+                logOffTask.Flags = TaskFlags.RunOnlyIfLoggedOn
                 logOffTask.SetAccountInformation(Environment.MachineName & "\" & inUserName, Nothing)
                 logOffTask.Hidden = inHideTask
                 If inXPFullName <> Nothing Then
@@ -352,8 +350,7 @@ Public Class clsTasks
         Try
             ' This result replaces the one set above, so a failed task creation still returns True
             ' if the batch copy succeeds.
-            Dim lAcctMod As New cls_ModifyUserAcct
-            lAcctMod = m_dynUserList.cls_ModifyUserAcct
+            Dim lAcctMod As cls_ModifyUserAcct = m_dynUserList.cls_ModifyUserAcct
             If lAcctMod.runBatchCommands("copy_bat.bat") Then
                 createTask = True
             Else
@@ -378,7 +375,6 @@ Public Class clsTasks
 ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inHideTask As Boolean) As Boolean
         Dim lSTS As New ScheduledTasks
         Dim lDailyTrigger As New DailyTrigger(inTime.Hour, inTime.Minute)
-        Dim lFlags As New TaskFlags
         Dim revisedName
         Dim autoMsgTask As TaskScheduler.Task
         Dim applicationName
@@ -420,7 +416,7 @@ ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inH
                 End If
                 autoMsgTask.ApplicationName = applicationName
                 autoMsgTask.Parameters = inUserName
-                autoMsgTask.Flags = lFlags.RunOnlyIfLoggedOn
+                autoMsgTask.Flags = TaskFlags.RunOnlyIfLoggedOn
                 autoMsgTask.SetAccountInformation(Environment.MachineName & "\" & inUserName, Nothing)
                 autoMsgTask.Hidden = inHideTask
                 If inXPFullName <> Nothing Then
@@ -472,7 +468,6 @@ ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inH
 
         Dim fullList() As String = lSTS.GetTaskNames
         upperBound = fullList.Length
-        lCounter = 0
         If upperBound <> 0 Then
             For lCounter = 0 To fullList.Length - 1
                 taskNames.Add(fullList(lCounter))
@@ -493,7 +488,6 @@ ByVal inTrigger As String, ByVal inDate As Date, ByVal inTime As Date, ByVal inH
 
         Dim fullList() As String = lSTS.GetTaskNames
         upperBound = fullList.Length
-        lCounter = 0
         If upperBound = 0 Then
             MsgBox("No tasks have been created.")
         Else

@@ -25,7 +25,6 @@ Public Class clsUserInfo
         ' Purpose: To see if a user is in the system - primarily to determine if PC Sitter user is already defined
         ' (if user type B account) or needs to be added
         ' Inputs: Machine name, based argument, and type of object
-        Dim group As Object
         Dim myComputer As Object
         Dim localUsers As DirectoryEntries
         Dim pe As IEnumerator
@@ -34,7 +33,6 @@ Public Class clsUserInfo
         Dim userName As DirectoryEntry = Nothing
         Dim allUsers As ArrayList = Nothing
         myComputer = New DirectoryEntry("WinNT://" & inMachineName)
-        group = New DirectoryEntry
         Dim foundGroupList As New ArrayList
         Dim gName As Object
 
@@ -107,7 +105,7 @@ Public Class clsUserInfo
 
         For Each member In CType(members, IEnumerable)
             Try
-                thisMember = New DirectoryEntry(CType(member, Object))
+                thisMember = New DirectoryEntry(member)
                 colUsersInGroup.Add(thisMember.Name)
             Catch exp As System.Exception
                 debugError = exp
@@ -139,10 +137,6 @@ leave:
         Dim name As String = Nothing
 
         myComputer = New DirectoryEntry("WinNT://" & inMachineName)
-        group = New DirectoryEntry
-
-        schemaclassname = Nothing
-        name = Nothing
 
         Dim sysUserList As New ArrayList
         Dim sysGroupList As New ArrayList
@@ -202,12 +196,10 @@ DontAdd2UserList:
         ' Returns: none
         Dim myComputer As Object
         Dim localUsers As DirectoryEntries
-        Dim localName As String = Nothing
         Dim pe As IEnumerator
 
 
         myComputer = New DirectoryEntry("WinNT://" & inMachineName)
-        localName = Nothing
 
         ' The lists are replaced on every call, so earlier results are dropped rather than
         ' appended to.

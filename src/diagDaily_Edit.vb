@@ -57,7 +57,7 @@ Public Class diagDaily_Edit
                 success = True
             End If
 
-            If CType(success, Boolean) Then
+            If success Then
                 MsgBox("Shutdown for " & Me.isXPHome & " successfully updated!", MsgBoxStyle.Information)
                 Me.Close()
                 diagUserScreen.Close()

@@ -73,8 +73,7 @@ Public Class diagLogonSelHours
         ' The account name is quoted so that a name containing spaces stays a single argument to
         ' net user.
         Dim lBatch As String = "Net User " & """" & Trim(diagLogonSelUser.currentSelUser) & """" & " /time:all"
-        Dim lUserObj As New cls_ModifyUserAcct
-        lUserObj = m_dynUserList.cls_ModifyUserAcct
+        Dim lUserObj As cls_ModifyUserAcct = m_dynUserList.cls_ModifyUserAcct
         If MsgBox("Allow " & Trim(lCurrentSelectedUser) & " to access computer anytime?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
             If lUserObj.runBatchCommands(lBatch) = True Then
@@ -184,7 +183,7 @@ Public Class diagLogonSelHours
         End If
         ' Relies on a long time format with a space before the AM/PM designator. With a US format,
         ' "13:00:00" becomes "1:00:00 PM" and the result is "1PM".
-        lReturn = FormatDateTime(CDate(inTime), DateFormat.LongTime).ToString
+        lReturn = FormatDateTime(CDate(inTime), DateFormat.LongTime)
         Dim lTimeArray As Object = lReturn.Split(":")
         lPrevTime = lTimeArray(0)
         lMilStringSplit = (lTimeArray(2).ToString).Split(" ")
@@ -201,7 +200,6 @@ Public Class diagLogonSelHours
         Dim lRetVal As Object = False
         Dim lValue As Object
         Dim lIsAll24_5Sunday, lIsAll24_5Monday, lIsAll24_5Tuesday, lIsAll24_5Wednesday, lIsAll24_5Thursday, lIsAll24_5Friday, lIsAll24_5Saturday As Object
-        lIsAll24_5Saturday = False
         lIsAll24_5Sunday = False
         lIsAll24_5Monday = False
         lIsAll24_5Tuesday = False

@@ -77,7 +77,7 @@ Public Class frmWebShowProgList
     Private Sub lstPrograms_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstPrograms.ColumnClick
 
         ' Identify column clicked.
-        Dim clickedCol As ColumnHeader = CType(lstPrograms.Columns(e.Column), ColumnHeader)
+        Dim clickedCol As ColumnHeader = lstPrograms.Columns(e.Column)
 
         ' Set sort methods based upon first click.
         Dim newSortingOrder As SortOrder

@@ -22,11 +22,7 @@ Public Module m_dynUserList
 
         ' This must run before the lists are read, because it fills NameList, FullNameList and
         ' DescList for this machine.
-        inClass.getUserProperties((lMachineName))
-
-        tempUserList = New ArrayList
-        tempFullNameList = New ArrayList
-        tempDescList = New ArrayList
+        inClass.getUserProperties(lMachineName)
 
         tempUserList = inClass.NameList
         tempFullNameList = inClass.FullNameList
@@ -50,7 +46,7 @@ Public Module m_dynUserList
 
                         'find the created Pcs users
                         'only change account name... not description
-                        If tempDescList(CInt(itemLST)).ToString.Contains("PC Sitter") = True Then
+                        If tempDescList(itemLST).ToString.Contains("PC Sitter") = True Then
                             ' On XP Home the first column is the full name and sub-item 1 is the
                             ' account name. Elsewhere the two are swapped. ClickListItem reads the
                             ' account name from the matching place.
@@ -58,45 +54,45 @@ Public Module m_dynUserList
                                 ' The trailing "*" marks an account this program manages.
                                 ' ClickListItem strips it, and the AdminUserListBox branch uses it
                                 ' to choose which limit buttons to enable.
-                                tempFullNameList(CInt(itemLST)) &= "*"
+                                tempFullNameList(itemLST) &= "*"
 
-                                inListBox.Items.Add(CStr(tempFullNameList(CInt(itemLST))), 0).ForeColor = Color.Red
-                                inListBox.Items.Item(x).SubItems.Add(tempUserList(CInt(itemLST)))
-                                inListBox.Items.Item(x).SubItems.Add(tempDescList(CInt(itemLST)))
+                                inListBox.Items.Add(CStr(tempFullNameList(itemLST)), 0).ForeColor = Color.Red
+                                inListBox.Items.Item(x).SubItems.Add(tempUserList(itemLST))
+                                inListBox.Items.Item(x).SubItems.Add(tempDescList(itemLST))
                             Else
-                                tempUserList(CInt(itemLST)) &= "*"
+                                tempUserList(itemLST) &= "*"
 
-                                inListBox.Items.Add(CStr(tempUserList(CInt(itemLST))), 0).ForeColor = Color.Red
-                                inListBox.Items.Item(x).SubItems.Add(tempFullNameList(CInt(itemLST)))
-                                inListBox.Items.Item(x).SubItems.Add(tempDescList(CInt(itemLST)))
+                                inListBox.Items.Add(CStr(tempUserList(itemLST)), 0).ForeColor = Color.Red
+                                inListBox.Items.Item(x).SubItems.Add(tempFullNameList(itemLST))
+                                inListBox.Items.Item(x).SubItems.Add(tempDescList(itemLST))
                             End If
                         Else
                             If My.MySettings.Default.osName = "XP Home" Then
-                                inListBox.Items.Add(CStr(tempFullNameList(CInt(itemLST))), 0)
-                                inListBox.Items.Item(x).SubItems.Add(tempUserList(CInt(itemLST)))
-                                inListBox.Items.Item(x).SubItems.Add(tempDescList(CInt(itemLST)))
+                                inListBox.Items.Add(CStr(tempFullNameList(itemLST)), 0)
+                                inListBox.Items.Item(x).SubItems.Add(tempUserList(itemLST))
+                                inListBox.Items.Item(x).SubItems.Add(tempDescList(itemLST))
                             Else
-                                inListBox.Items.Add(CStr(tempUserList(CInt(itemLST))), 0)
-                                inListBox.Items.Item(x).SubItems.Add(tempFullNameList(CInt(itemLST)))
-                                inListBox.Items.Item(x).SubItems.Add(tempDescList(CInt(itemLST)))
+                                inListBox.Items.Add(CStr(tempUserList(itemLST)), 0)
+                                inListBox.Items.Item(x).SubItems.Add(tempFullNameList(itemLST))
+                                inListBox.Items.Item(x).SubItems.Add(tempDescList(itemLST))
                             End If
                         End If
                     Else
 
                         'find the created Pcs users
                         If My.MySettings.Default.osName = "XP Home" Then
-                            If tempDescList(CInt(itemLST)).ToString.Contains("PC Sitter") = True Then
-                                tempFullNameList(CInt(itemLST)).ToString.Replace("*", "")
-                                inListBox.Items.Add(CStr(tempFullNameList(CInt(itemLST))), 0)
-                                inListBox.Items.Item(x).SubItems.Add(tempUserList(CInt(itemLST)))
-                                inListBox.Items.Item(x).SubItems.Add(tempDescList(CInt(itemLST)))
+                            If tempDescList(itemLST).ToString.Contains("PC Sitter") = True Then
+                                tempFullNameList(itemLST).ToString.Replace("*", "")
+                                inListBox.Items.Add(CStr(tempFullNameList(itemLST)), 0)
+                                inListBox.Items.Item(x).SubItems.Add(tempUserList(itemLST))
+                                inListBox.Items.Item(x).SubItems.Add(tempDescList(itemLST))
                             End If
                         Else
-                            If tempDescList(CInt(itemLST)).ToString.Contains("PC Sitter") = True Then
-                                tempUserList(CInt(itemLST)).ToString.Replace("*", "")
-                                inListBox.Items.Add(CStr(tempUserList(CInt(itemLST))), 0)
-                                inListBox.Items.Item(x).SubItems.Add(tempFullNameList(CInt(itemLST)))
-                                inListBox.Items.Item(x).SubItems.Add(tempDescList(CInt(itemLST)))
+                            If tempDescList(itemLST).ToString.Contains("PC Sitter") = True Then
+                                tempUserList(itemLST).ToString.Replace("*", "")
+                                inListBox.Items.Add(CStr(tempUserList(itemLST)), 0)
+                                inListBox.Items.Item(x).SubItems.Add(tempFullNameList(itemLST))
+                                inListBox.Items.Item(x).SubItems.Add(tempDescList(itemLST))
                             End If
                         End If
                     End If
@@ -120,10 +116,10 @@ Public Module m_dynUserList
             Dim tempArrayList As New ArrayList
             For itemLST = 0 To inClass.UserList.Count - 1
                 If tempFullNameList.Count > 0 Then
-                    If tempDescList(CInt(itemLST)).ToString.Contains("PC Sitter") = True Then
+                    If tempDescList(itemLST).ToString.Contains("PC Sitter") = True Then
                         ' Only managed accounts are returned, each as "name|fullname", for example
                         ' "kid|Kid Account".
-                        tempArrayList.Add(tempUserList(CInt(itemLST)) + "|" + tempFullNameList(CInt(itemLST)))
+                        tempArrayList.Add(tempUserList(itemLST) + "|" + tempFullNameList(itemLST))
                     End If
                 End If
             Next
@@ -145,8 +141,6 @@ Public Module m_dynUserList
         Dim xpHome = False
 
 
-        selectedUser2 = Nothing
-        xpHome = False
         If My.MySettings.Default.osName = "XP Home" Then
             xpHome = True
             selectedUser = sender.SelectedItems(0).Text
@@ -257,7 +251,7 @@ Public Module m_dynUserList
 
             parent.currentSelUser = curSelectedUser
             ' The hours for each user are kept in a file named after the account, "<user>.txt".
-            If mySettings.openFile((curSelectedUser & ".txt"), curSelectedUser) = True Then
+            If mySettings.openFile(curSelectedUser & ".txt", curSelectedUser) = True Then
 
                 mySettings.readFile()
 
@@ -276,10 +270,10 @@ Public Module m_dynUserList
                         ' appended on a new line, giving "-->a", a line feed, then "-->b".
                         Dim tempText = parent.controls.item(x).Text
                         If r = 0 Then
-                            changeLabel(parent.controls.item(x), "-->" & Trim(CStr(mySettings.LogonHrsAllowed(CInt(r)))))
+                            changeLabel(parent.controls.item(x), "-->" & Trim(CStr(mySettings.LogonHrsAllowed(r))))
                         Else
 
-                            changeLabel(parent.controls.item(x), tempText & ControlChars.Lf & "-->" & Trim(CStr(mySettings.LogonHrsAllowed(CInt(r)))))
+                            changeLabel(parent.controls.item(x), tempText & ControlChars.Lf & "-->" & Trim(CStr(mySettings.LogonHrsAllowed(r))))
                         End If
 
 
@@ -372,27 +366,25 @@ Public Module m_dynUserList
         Dim count As Integer
         Dim sr As StreamReader
         Dim TextLine As String
-        Dim inFile As String
-        inFile = inFileName
         Dim logonHrs = New ArrayList
 
         Dim objType = inObject.Name
 
         ' For example, "kid.txt" gives the command net user "kid" > "kid.txt".
         tempName = Trim(inFileName.Replace(".txt", ""))
-        cmd = "net user """ & tempName & """ > """ & inFile & """"
+        cmd = "net user """ & tempName & """ > """ & inFileName & """"
 
         Try
 
             ' If the file exists on the system then you can parse accordingly.
-            If File.Exists(inFile) = True Then
+            If File.Exists(inFileName) = True Then
                 m_runBatch_old.setFileData(inFileName)
 
                 ' The file is only parsed into an empty target, so existing text is never appended
                 ' to.
                 If inObject.Text = Nothing Then
 
-                    sr = New StreamReader(inFile)
+                    sr = New StreamReader(inFileName)
                     Do While sr.Peek() <> -1
 
                         If objType = "rtbReport" Then
@@ -441,8 +433,8 @@ Public Module m_dynUserList
                 m_systemHours.getSystemUserHours(cmd)
                 ' The second call reads the file that the net user command has just written; when
                 ' the command wrote none, there is nothing to read and the result stays False.
-                If File.Exists(inFile) = True Then
-                    getFile = getFile(inFile, inObject)
+                If File.Exists(inFileName) = True Then
+                    getFile = getFile(inFileName, inObject)
                 End If
 
             End If
@@ -473,8 +465,8 @@ Public Module m_dynUserList
 
             ' The log-off task and its "_text" task match, not another account's task whose name
             ' starts the same; the last one found sets the frequency.
-            If UCase(tempArray(CInt(x)).ToString) = UCase(tempTaskName & ".job") Or UCase(tempArray(CInt(x)).ToString) = UCase(tempTaskName & "_text.job") Then
-                task.getSettings(CStr(tempArray(CInt(x))))
+            If UCase(tempArray(x).ToString) = UCase(tempTaskName & ".job") Or UCase(tempArray(x).ToString) = UCase(tempTaskName & "_text.job") Then
+                task.getSettings(CStr(tempArray(x)))
                 tempFreq = task.freq
                 foundTask = True
             End If

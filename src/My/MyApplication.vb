@@ -50,9 +50,9 @@ Namespace My
                 ' The "Home" test runs first, so a name containing both words is stored as "XP
                 ' Home". The match is case-sensitive, and if neither word appears, osName keeps
                 ' whatever value was saved on an earlier run.
-                If wmi.OsName.ToString.Contains("Home") Then
+                If wmi.OsName.Contains("Home") Then
                     My.Settings.osName = "XP Home"
-                ElseIf wmi.OsName.ToString.Contains("Professional") Then
+                ElseIf wmi.OsName.Contains("Professional") Then
                     My.Settings.osName = "XP Pro"
                 End If
                 log.writeLine("Successfully obtained os name in clsWMI.")
