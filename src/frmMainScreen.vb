@@ -98,9 +98,8 @@ Public Class frmMainScreen
 
     Private Sub OrderProVersionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OrderProVersionToolStripMenuItem.Click
 
-        ' Chr(34) wraps the address in double quotes so that explorer receives it as a single
-        ' argument.
-        Shell("explorer " & Chr(34) & "http://www.softwarevendor.example/products.htm" & Chr(34), AppWinStyle.NormalFocus)
+        ' The address goes in double quotes so that explorer receives it as a single argument.
+        Shell("explorer " & ControlChars.Quote & "http://www.softwarevendor.example/products.htm" & ControlChars.Quote, AppWinStyle.NormalFocus)
 
     End Sub
 
