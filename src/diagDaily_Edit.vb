@@ -17,7 +17,7 @@ Public Class diagDaily_Edit
     Private Sub OK_Button_Click(ByVal sender As System.Object, _
                                 ByVal e As System.EventArgs) Handles OK_Button.Click
 
-        Dim task As Object
+        Dim caption As Object
 
         Dim objSchedule As New clsTasks
         Dim sUsername As String = Nothing
@@ -34,8 +34,8 @@ Public Class diagDaily_Edit
 
         ' The branch depends on the button caption, and editMode changes it to "Update". Renaming
         ' either caption changes which path runs.
-        task = sender.text
-        If task = "Save" Then
+        caption = sender.text
+        If caption = "Save" Then
 
             ' The text record is written only after the scheduled task is created, so a failed
             ' create leaves no record behind.
@@ -58,12 +58,12 @@ Public Class diagDaily_Edit
             End If
 
             If success Then
-                MsgBox("Shutdown for " & Me.isXPHome & " successfully updated!", MsgBoxStyle.Information)
+                MsgBox("Shutdown for " & Me.selectedUserName & " successfully updated!", MsgBoxStyle.Information)
                 Me.Close()
                 diagUserScreen.Close()
             Else
-                MsgBox("Shutdown for " & Me.isXPHome & " failed! Please try again.", MsgBoxStyle.Information)
-                clsLogger.writeLine("Shutdown for " & Me.isXPHome & " failed!")
+                MsgBox("Shutdown for " & Me.selectedUserName & " failed! Please try again.", MsgBoxStyle.Information)
+                clsLogger.writeLine("Shutdown for " & Me.selectedUserName & " failed!")
             End If
         End If
     End Sub
@@ -81,9 +81,9 @@ Public Class diagDaily_Edit
 
     Public Function editMode(ByVal inUserToEdit As String) As Boolean
 
-        lblDailyTitle.Text = "Update " & UCase(isXPHome()) & "'s shutdown time."
+        lblDailyTitle.Text = "Update " & UCase(selectedUserName()) & "'s shutdown time."
         txtEditMode.Visible = True
-        txtEditMode.Text = m_dynUserList.getUserTasks(isXPHome).Replace("At", "")
+        txtEditMode.Text = m_dynUserList.getUserTasks(selectedUserName).Replace("At", "")
 
         OK_Button.Text = "Update"
 
@@ -96,24 +96,24 @@ Public Class diagDaily_Edit
     Private Sub btnAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdvanced.Click
         Dim r As MsgBoxResult
 
-        Dim sParentUser As String
+        Dim sUserToRun As String
 
-        Dim o As New clsTasks
+        Dim objSchedule As New clsTasks
 
         Dim sUsername As String = Nothing
         If diagUserScreen.isXPHome Then
             sUsername = diagUserScreen.xpHomeSelUser
-            sParentUser = diagUserScreen.currentUserSel
+            sUserToRun = diagUserScreen.currentUserSel
         Else
-            sParentUser = diagUserScreen.currentUserSel
+            sUserToRun = diagUserScreen.currentUserSel
         End If
 
         r = MsgBox("Display the Standard Windows' Scheduled Tasks for updating?", MsgBoxStyle.YesNo)
 
         If r = MsgBoxResult.Yes Then
             Try
-                o.getPropPages(sParentUser, sUsername)
-                o = Nothing
+                objSchedule.getPropPages(sUserToRun, sUsername)
+                objSchedule = Nothing
             Catch ex As Exception
                 MsgBox("Can't load the Scheduled Tasks for " & currentUserSel & "'s shutdown task. See logs.")
                 clsLogger.writeLine("Can't load standard windows prop pages for " & _
@@ -122,7 +122,7 @@ Public Class diagDaily_Edit
         End If
     End Sub
 
-    Private Function isXPHome() As String
+    Private Function selectedUserName() As String
         Dim sUsername As String
         If diagUserScreen.isXPHome Then
             sUsername = xpHomeSelUser

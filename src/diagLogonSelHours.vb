@@ -10,7 +10,7 @@ Public Class diagLogonSelHours
     Dim lCurrentSelectedUser = Nothing
     Public totSelDays = Nothing
     ''' <summary>
-    ''' One list per weekday, filled by Button1_Click and read by setHoursUS. lS holds Saturday.
+    ''' One list per weekday, filled by Button1_Click and read by setHoursUS.
     ''' </summary>
     Public lSu As New ArrayList
     Public lM As New ArrayList
@@ -18,7 +18,7 @@ Public Class diagLogonSelHours
     Public lW As New ArrayList
     Public lTh As New ArrayList
     Public lF As New ArrayList
-    Public lS As New ArrayList
+    Public lSa As New ArrayList
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, _
                                 ByVal e As System.EventArgs)
@@ -103,7 +103,7 @@ Public Class diagLogonSelHours
         lW = New ArrayList
         lTh = New ArrayList
         lF = New ArrayList
-        lS = New ArrayList
+        lSa = New ArrayList
 
         Dim i = 0
         Dim y = 0
@@ -133,7 +133,7 @@ Public Class diagLogonSelHours
                         Case 5
                             lCurrentDayBaseList = lF
                         Case 6
-                            lCurrentDayBaseList = lS
+                            lCurrentDayBaseList = lSa
                         Case Else
                             lCurrentDayBaseList = Nothing
                     End Select
@@ -199,14 +199,14 @@ Public Class diagLogonSelHours
         Dim x As Object
         Dim lRetVal As Object = False
         Dim lValue As Object
-        Dim lIsAll24_5Sunday, lIsAll24_5Monday, lIsAll24_5Tuesday, lIsAll24_5Wednesday, lIsAll24_5Thursday, lIsAll24_5Friday, lIsAll24_5Saturday As Object
-        lIsAll24_5Sunday = False
-        lIsAll24_5Monday = False
-        lIsAll24_5Tuesday = False
-        lIsAll24_5Wednesday = False
-        lIsAll24_5Thursday = False
-        lIsAll24_5Friday = False
-        lIsAll24_5Saturday = False
+        Dim lIsAllDaySunday, lIsAllDayMonday, lIsAllDayTuesday, lIsAllDayWednesday, lIsAllDayThursday, lIsAllDayFriday, lIsAllDaySaturday As Object
+        lIsAllDaySunday = False
+        lIsAllDayMonday = False
+        lIsAllDayTuesday = False
+        lIsAllDayWednesday = False
+        lIsAllDayThursday = False
+        lIsAllDayFriday = False
+        lIsAllDaySaturday = False
         Dim lSuBase, lMBase, lTBase, lWBase, lThBase, lFBase, lSaBase As String
         lSuBase = "Su,"
         lMBase = "M,"
@@ -227,13 +227,13 @@ Public Class diagLogonSelHours
                 ' A whole marked day arrives as one range, "00:00:00" to "1.00:00:00" (the text of
                 ' a one-day TimeSpan). It is written as "00:00-00:00".
                 If lSu(0) = "00:00:00" And lSu(1) = "1.00:00:00" Then
-                    lIsAll24_5Sunday = True
+                    lIsAllDaySunday = True
                     lSuBase = lSuBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Sunday = False
+                    lIsAllDaySunday = False
                 End If
             End If
-            If lIsAll24_5Sunday = False Then
+            If lIsAllDaySunday = False Then
                 For x = 0 To lSu.Count - 1
                     ' Even indexes are range starts and odd indexes are ends, and a "1.00:00:00"
                     ' end becomes "00:00". The seconds are cut off, as net user takes hh:mm.
@@ -256,13 +256,13 @@ Public Class diagLogonSelHours
             End If
             If lM.Count = 2 Then
                 If lM(0) = "00:00:00" And lM(1) = "1.00:00:00" Then
-                    lIsAll24_5Monday = True
+                    lIsAllDayMonday = True
                     lMBase = lMBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Monday = False
+                    lIsAllDayMonday = False
                 End If
             End If
-            If lIsAll24_5Monday = False Then
+            If lIsAllDayMonday = False Then
 
                 For x = 0 To lM.Count - 1
                     If lM(x) = "1.00:00:00" Then
@@ -283,13 +283,13 @@ Public Class diagLogonSelHours
             End If
             If lT.Count = 2 Then
                 If lT(0) = "00:00:00" And lT(1) = "1.00:00:00" Then
-                    lIsAll24_5Tuesday = True
+                    lIsAllDayTuesday = True
                     lTBase = lTBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Tuesday = False
+                    lIsAllDayTuesday = False
                 End If
             End If
-            If lIsAll24_5Tuesday = False Then
+            If lIsAllDayTuesday = False Then
                 For x = 0 To lT.Count - 1
                     If lT(x) = "1.00:00:00" Then
                         lT(x) = "00:00"
@@ -309,13 +309,13 @@ Public Class diagLogonSelHours
             End If
             If lW.Count = 2 Then
                 If lW(0) = "00:00:00" And lW(1) = "1.00:00:00" Then
-                    lIsAll24_5Wednesday = True
+                    lIsAllDayWednesday = True
                     lWBase = lWBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Wednesday = False
+                    lIsAllDayWednesday = False
                 End If
             End If
-            If lIsAll24_5Wednesday = False Then
+            If lIsAllDayWednesday = False Then
 
                 For x = 0 To lW.Count - 1
                     If lW(x) = "1.00:00:00" Then
@@ -336,13 +336,13 @@ Public Class diagLogonSelHours
             End If
             If lTh.Count = 2 Then
                 If lTh(0) = "00:00:00" And lTh(1) = "1.00:00:00" Then
-                    lIsAll24_5Thursday = True
+                    lIsAllDayThursday = True
                     lThBase = lThBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Thursday = False
+                    lIsAllDayThursday = False
                 End If
             End If
-            If lIsAll24_5Thursday = False Then
+            If lIsAllDayThursday = False Then
 
                 For x = 0 To lTh.Count - 1
                     If lTh(x) = "1.00:00:00" Then
@@ -363,13 +363,13 @@ Public Class diagLogonSelHours
             End If
             If lF.Count = 2 Then
                 If lF(0) = "00:00:00" And lF(1) = "1.00:00:00" Then
-                    lIsAll24_5Friday = True
+                    lIsAllDayFriday = True
                     lFBase = lFBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Friday = False
+                    lIsAllDayFriday = False
                 End If
             End If
-            If lIsAll24_5Friday = False Then
+            If lIsAllDayFriday = False Then
                 For x = 0 To lF.Count - 1
                     If lF(x) = "1.00:00:00" Then
                         lF(x) = "00:00"
@@ -387,27 +387,27 @@ Public Class diagLogonSelHours
                     End If
                 Next
             End If
-            If lS.Count = 2 Then
-                If lS(0) = "00:00:00" And lS(1) = "1.00:00:00" Then
-                    lIsAll24_5Saturday = True
+            If lSa.Count = 2 Then
+                If lSa(0) = "00:00:00" And lSa(1) = "1.00:00:00" Then
+                    lIsAllDaySaturday = True
                     lSaBase = lSaBase & "00:00-00:00"
                 Else
-                    lIsAll24_5Saturday = False
+                    lIsAllDaySaturday = False
                 End If
             End If
-            If lIsAll24_5Saturday = False Then
-                For x = 0 To lS.Count - 1
-                    If lS(x) = "1.00:00:00" Then
-                        lS(x) = "00:00"
+            If lIsAllDaySaturday = False Then
+                For x = 0 To lSa.Count - 1
+                    If lSa(x) = "1.00:00:00" Then
+                        lSa(x) = "00:00"
                     End If
-                    lS(x) = lS(x).Substring(0, 5)
+                    lSa(x) = lSa(x).Substring(0, 5)
                     If IsEven(x) = True Then
-                        lSaBase = lSaBase + lS(x) + "-"
+                        lSaBase = lSaBase + lSa(x) + "-"
                     Else
-                        If x = lS.Count - 1 Then
-                            lSaBase = lSaBase + lS(x)
+                        If x = lSa.Count - 1 Then
+                            lSaBase = lSaBase + lSa(x)
                         Else
-                            lSaBase = lSaBase + lS(x) + ";Sa,"
+                            lSaBase = lSaBase + lSa(x) + ";Sa,"
                         End If
 
                     End If
@@ -466,7 +466,7 @@ Public Class diagLogonSelHours
             End If
             ' The per-day command above has already run by this point. Answering No here only
             ' withholds the Saved message and the reset; it does not undo that command.
-            If lIsAll24_5Sunday And lIsAll24_5Monday And lIsAll24_5Tuesday And lIsAll24_5Wednesday And lIsAll24_5Thursday And lIsAll24_5Friday And lIsAll24_5Saturday Then
+            If lIsAllDaySunday And lIsAllDayMonday And lIsAllDayTuesday And lIsAllDayWednesday And lIsAllDayThursday And lIsAllDayFriday And lIsAllDaySaturday Then
                 If MsgBox("All hours selected. Allow " & UCase(lCurrentSelectedUser) & " to use this computer anytime?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     lBatchFileIn = "net user " & """" & Trim(diagLogonSelUser.currentSelUser) & """" & " /time:all"
 

@@ -3,7 +3,7 @@ Public Class diagShutdownGUI
     ''' <summary>
     ''' Seconds left; with the 1000 ms timer interval this is about one minute.
     ''' </summary>
-    Private secPassed = 60
+    Private secondsLeft = 60
 
 
     Private Sub diagShutdownGUI_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -22,10 +22,10 @@ Public Class diagShutdownGUI
 
 
     Private Sub TimerFired(ByVal sender As Object, ByVal e As EventArgs)
-        secPassed -= 1
-        txtTime.Text = "Time before shutdown: " & secPassed
+        secondsLeft -= 1
+        txtTime.Text = "Time before shutdown: " & secondsLeft
         ' The message box blocks this handler, so the script starts only after it is dismissed.
-        If secPassed = 0 Then
+        If secondsLeft = 0 Then
             Timer1.Enabled = False
             MsgBox("shutdown now")
             Shell("""C:\program files\PC Sitter\run_shutdown.bat """, AppWinStyle.Hide)

@@ -71,22 +71,22 @@ Public Class diagUserScreen
     ''' first succeeded, and either failure shows the same retry message.
     ''' </summary>
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If MsgBox("Delete " & isXPHomeUser() & " 's scheduled shutdown?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+        If MsgBox("Delete " & selectedUserName() & " 's scheduled shutdown?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Dim shut As New clsTasks()
-            Dim ret As Boolean = shut.deleteTask(isXPHomeUser(), Nothing)
+            Dim ret As Boolean = shut.deleteTask(selectedUserName(), Nothing)
             shut = Nothing
             If ret Then
                 shut = Nothing
                 Dim shutText As New clsTasks()
-                ret = shutText.deleteTask(isXPHomeUser(), "text")
+                ret = shutText.deleteTask(selectedUserName(), "text")
                 shutText = Nothing
                 If ret Then
-                    MsgBox("Successfully deleted " & isXPHomeUser() & "'s scheduled shutdown")
+                    MsgBox("Successfully deleted " & selectedUserName() & "'s scheduled shutdown")
                 Else
-                    MsgBox("Problem deleting " & isXPHomeUser() & "'s scheduled shutdown." & vbLf & vbLf & "Please try again.")
+                    MsgBox("Problem deleting " & selectedUserName() & "'s scheduled shutdown." & vbLf & vbLf & "Please try again.")
                 End If
             Else
-                MsgBox("Problem deleting " & isXPHomeUser() & "'s scheduled shutdown." & vbLf & vbLf & "Please try again.")
+                MsgBox("Problem deleting " & selectedUserName() & "'s scheduled shutdown." & vbLf & vbLf & "Please try again.")
             End If
         End If
     End Sub
@@ -95,11 +95,11 @@ Public Class diagUserScreen
         If MsgBox("Delete " & currentUserSel & " 's scheduled shutdown?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
             Dim shutOne As New clsTasks()
-            shutOne.deleteTask(isXPHomeUser(), Nothing)
+            shutOne.deleteTask(selectedUserName(), Nothing)
             shutOne = Nothing
 
             Dim shutText As New clsTasks()
-            shutText.deleteTask(isXPHomeUser(), "text")
+            shutText.deleteTask(selectedUserName(), "text")
             shutText = Nothing
             MsgBox("Successfully deleted " & currentUserSel & "'s scheduled shutdown")
         End If
@@ -112,7 +112,7 @@ Public Class diagUserScreen
     ''' <summary>
     ''' On XP Home the task is named by xpHomeSelUser; otherwise currentUserSel names it.
     ''' </summary>
-    Private Function isXPHomeUser() As String
+    Private Function selectedUserName() As String
         Dim str As String
         If isXPHome Then
             str = xpHomeSelUser

@@ -5,7 +5,7 @@ Imports PC_Sitter_Lite.clsLog
 ''' </summary>
 Public Class frmMainScreen
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles helpMenu.Click
+    Private Sub helpMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles helpMenu.Click
 
         Dim x As System.Windows.Forms.ToolStripItemCollection
 
@@ -45,15 +45,15 @@ Public Class frmMainScreen
     ''' </summary>
     Private Sub frmMainScreen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim testLog As New clsLog
-        Dim test As clsSystemInfo = New clsSystemInfo()
+        Dim log As New clsLog
+        Dim sysInfo As clsSystemInfo = New clsSystemInfo()
 
-        If test.isAdmin() Then
+        If sysInfo.isAdmin() Then
 
 
         Else
             'not an admin: log the attempt, then end application
-            testLog.writeLine("PC Sitter Access violation. User " & System.Environment.UserName & " who is not an Administrator attempted to access PC Sitter!")
+            log.writeLine("PC Sitter Access violation. User " & System.Environment.UserName & " who is not an Administrator attempted to access PC Sitter!")
 
             ' Application.Exit does not leave this handler early, so the lines below it still run
             ' before the application shuts down.
@@ -62,7 +62,7 @@ Public Class frmMainScreen
         End If
 
 
-        testLog = Nothing
+        log = Nothing
 
 
     End Sub
