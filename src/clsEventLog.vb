@@ -9,7 +9,7 @@ Public Class clsEventLog
     Public Function getEventLog(ByVal inUser, ByVal inFullName) As ArrayList
 
         Dim logCtTotal = 0
-        Dim logHOurs
+        Dim logTime
 
         Dim evlog As System.Diagnostics.EventLog
         Dim evArr = EventLog.GetEventLogs
@@ -28,8 +28,8 @@ Public Class clsEventLog
                         ' matches. An empty full name is not matched, as it is in every message.
                         If evlog.Entries(ii).Message.Contains(inUser) Or (inFullName <> "" AndAlso evlog.Entries(ii).Message.Contains(inFullName)) Then
                             logCtTotal = logCtTotal + 1
-                            logHOurs = vbCrLf & "Time: " & evlog.Entries(ii).TimeGenerated.ToString
-                            logData.Add(evlog.Entries(ii).Message + logHOurs)
+                            logTime = vbCrLf & "Time: " & evlog.Entries(ii).TimeGenerated.ToString
+                            logData.Add(evlog.Entries(ii).Message + logTime)
                         End If
                     End If
                 Next ii

@@ -16,7 +16,7 @@ Public Class clsHTMLGenEvtLog
         ' position at zero.
         Dim fs As New FileStream(inFileName, FileMode.Create, FileAccess.Write)
         Dim fw As StreamWriter
-        Dim watermarkFolder = System.Windows.Forms.Application.StartupPath + "\Resources\pc_sitter_watermark.gif"
+        Dim watermarkFile = System.Windows.Forms.Application.StartupPath + "\Resources\pc_sitter_watermark.gif"
         Dim mUrl, wcPath, idVal As Object
         Dim myLine As Object
         Dim i As Object
@@ -38,7 +38,7 @@ Public Class clsHTMLGenEvtLog
         fw.WriteLine("background-image:")
         ' The watermark is referenced by its absolute path under the application folder, so the
         ' page shows it only on this machine.
-        fw.WriteLine("url('" & watermarkFolder & "')")
+        fw.WriteLine("url('" & watermarkFile & "')")
         fw.WriteLine("}")
         fw.WriteLine("</STYLE>")
         fw.WriteLine("<SCRIPT language='javascript'>")

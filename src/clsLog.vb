@@ -5,7 +5,7 @@ Imports Microsoft.VisualBasic.Logging
 Public Class clsLog
     ' One log for all instances: Mono's FileLogTraceListener, unlike the .NET Framework's, does not
     ' share its open file with another listener, so a second Log's entries would be lost.
-    Shared lLoggerx As New Log
+    Shared lLog As New Log
     Dim lLogger As New FileLogTraceListener
 
 
@@ -13,7 +13,7 @@ Public Class clsLog
     Public Sub New()
         ' Points lLogger at the Log's own default writer so these settings apply to the file that
         ' WriteEntry writes to.
-        lLogger = lLoggerx.DefaultFileLogWriter
+        lLogger = lLog.DefaultFileLogWriter
         lLogger.IncludeHostName = True
         lLogger.LogFileCreationSchedule = LogFileCreationScheduleOption.Daily
         ' Each entry is in the file when writeLine returns, so none is lost when the program ends.
@@ -80,10 +80,10 @@ Public Class clsLog
         Try
             ' Each entry holds the time, the message, user name, app version, Windows version and
             ' the osName setting.
-            lLoggerx.WriteEntry(Now & " " & inMsg & " --> user:" & Environment.UserName & "--> app vers:" & System.String.Format("Version {0}", My.Application.Info.Version.ToString()) & "-->win vers:" & Environment.OSVersion.ToString() & " | " & My.Settings.osName)
+            lLog.WriteEntry(Now & " " & inMsg & " --> user:" & Environment.UserName & "--> app vers:" & System.String.Format("Version {0}", My.Application.Info.Version.ToString()) & "-->win vers:" & Environment.OSVersion.ToString() & " | " & My.Settings.osName)
         Catch ex As Exception
             ' A failed entry is dropped; the writer settings are applied again for the next call.
-            lLogger = lLoggerx.DefaultFileLogWriter
+            lLogger = lLog.DefaultFileLogWriter
             lLogger.IncludeHostName = True
             lLogger.LogFileCreationSchedule = LogFileCreationScheduleOption.Daily
             lLogger.AutoFlush = True

@@ -5,15 +5,15 @@ Imports System.IO
 ''' </summary>
 Public Class clsMakeBatchs
     Public Function makeFiles() As Boolean
-        Dim findUserBat = "copy_bat.bat"
+        Dim copyBat = "copy_bat.bat"
         Dim getUserBat As String
-        Dim makeShutdownBat As String
+        Dim alertFolder As String
         Dim mkShutdownFile = "run_shutdown.bat"
         Dim runStartPage = "run_text.bat"
         Dim runUserGroups As String
         Dim rtn As Boolean
         runUserGroups = "run_grps_usrs.bat"
-        makeShutdownBat = Application.StartupPath & "\Shutdown\Alert\"
+        alertFolder = Application.StartupPath & "\Shutdown\Alert\"
         Dim sysIn As New clsSystemInfo
         Dim sysDrive = sysIn.getSystemDrive
         getUserBat = "getuser.bat"
@@ -29,7 +29,7 @@ Public Class clsMakeBatchs
             ' waits one second.
             sw.WriteLine("shutdown -s -t 01 -c ""PC Sitter Shutdown. Hi, %1! You computer is shutting down.""")
             sw.Close()
-            Dim fsFB As New FileStream(findUserBat, FileMode.Create, FileAccess.Write)
+            Dim fsFB As New FileStream(copyBat, FileMode.Create, FileAccess.Write)
             Dim swFB As New StreamWriter(fsFB)
             swFB.BaseStream.Seek(0, SeekOrigin.End)
             ' Quotes are needed because "program files" contains a space; each appended Lf adds a
@@ -41,7 +41,7 @@ Public Class clsMakeBatchs
             swFB.WriteLine("copy Ntrights.exe """ & sysDrive & ":\program files\PC Sitter" & ControlChars.Quote & ControlChars.Lf)
             ' Copies everything in Shutdown\Alert under the startup folder into the same target
             ' folder.
-            swFB.WriteLine("copy " & """" & makeShutdownBat & "*.*" & """" & " " & """" & sysDrive & ":\program files\PC Sitter" & ControlChars.Quote & ControlChars.Lf)
+            swFB.WriteLine("copy " & """" & alertFolder & "*.*" & """" & " " & """" & sysDrive & ":\program files\PC Sitter" & ControlChars.Quote & ControlChars.Lf)
             swFB.Close()
             Dim fsRT As New FileStream(runStartPage, FileMode.Create, FileAccess.Write)
             Dim swRT As New StreamWriter(fsRT)
@@ -49,8 +49,8 @@ Public Class clsMakeBatchs
             swRT.WriteLine("cd """ & sysDrive & ":\Program Files\PC Sitter" & ControlChars.Quote)
             swRT.WriteLine("start index.hta")
             swRT.Close()
-            Dim fsruga As New FileStream(runUserGroups, FileMode.Create, FileAccess.Write)
-            Dim swGU As New StreamWriter(fsruga)
+            Dim fsGU As New FileStream(runUserGroups, FileMode.Create, FileAccess.Write)
+            Dim swGU As New StreamWriter(fsGU)
             swGU.BaseStream.Seek(0, SeekOrigin.End)
             ' > creates or overwrites the list and >> appends, so the groups follow the users in
             ' one file.

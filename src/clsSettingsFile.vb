@@ -76,9 +76,9 @@ Public Class clsSettingsFile
         Dim tempBufArray() As String = Nothing
         Dim strLine As String
         Dim strValue As Object
-        Dim startDateSec As Object
-        Dim startDateMin As Date
-        Dim stopDateMin As Date
+        Dim dayName As Object
+        Dim startTime As Date
+        Dim stopTime As Date
         Dim indexPos As Integer
 
         Dim strDate As Object
@@ -95,12 +95,12 @@ Public Class clsSettingsFile
                 'use this as starting point and index into string from last section
                 If strLine.Contains("Local Group") Then
                     'Replace the first asterisk
-                    Dim strArray As String
+                    Dim groupsLine As String
                     ' Commas are removed before the split on "*", so each group name is one
                     ' element. Element 0 holds the label text before the first asterisk.
-                    strArray = strLine.Replace(",", "")
+                    groupsLine = strLine.Replace(",", "")
                     'Split the string into substrings by asterisk and fill the array
-                    tempBufArray = strArray.Split("*")
+                    tempBufArray = groupsLine.Split("*")
                     'Use the last two strings in the array--- these should be local group memberships
                     GroupsBelongArr = tempBufArray
                     'index into string
@@ -131,14 +131,14 @@ Public Class clsSettingsFile
                         ' space-separated items. Item 3 is the dash and is skipped. Joining the
                         ' time and AM/PM (for example "8:00" + "AM") gives text that converts to a
                         ' Date.
-                        startDateSec = itemArray(0)
-                        startDateMin = itemArray(1) + itemArray(2)
+                        dayName = itemArray(0)
+                        startTime = itemArray(1) + itemArray(2)
 
-                        stopDateMin = itemArray(4) + itemArray(5)
+                        stopTime = itemArray(4) + itemArray(5)
 
                         ' Format "t" gives the short time in the current culture. An input of
                         ' "Monday 8:00 AM - 5:00 PM" comes out in the same shape.
-                        strLine = startDateSec + " " + Format(startDateMin, "t") + " - " + Format(stopDateMin, "t")
+                        strLine = dayName + " " + Format(startTime, "t") + " - " + Format(stopTime, "t")
                     End If
 
                     ' Each hours line is added here. getAllValues shows only the first one.

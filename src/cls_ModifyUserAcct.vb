@@ -205,21 +205,21 @@ Public Class cls_ModifyUserAcct
     ''' </summary>
     Public Function enableCDBurning() As Boolean
         Dim clsReg As New clsRegistry
-        Dim topKeyString As Object = "allocatedasd"
-        Dim regKey As Object = "Winlogon"
-        Dim skCurrentUser As Microsoft.Win32.RegistryKey
+        Dim valueName As Object = "allocatedasd"
+        Dim subKeyName As Object = "Winlogon"
+        Dim currentVersionKey As Microsoft.Win32.RegistryKey
         Dim blnValueWritten
         Dim readValue
-        skCurrentUser = clsReg.HKeyLocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\", True)
+        currentVersionKey = clsReg.HKeyLocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\", True)
 
-        If clsReg.ReadValue(skCurrentUser, regKey, topKeyString, "2") Then
+        If clsReg.ReadValue(currentVersionKey, subKeyName, valueName, "2") Then
             clsLogger.writeLine("Successfully read from HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\Winlogon in registry.")
             readValue = clsReg.ValueRead
             If readValue.ToString.Equals("2") Then
                 clsLogger.writeLine("CD Burning is already enabled on this machine.")
             Else 'current is disabled
                 clsLogger.writeLine("Enabling CD Burning.")
-                blnValueWritten = clsReg.WriteValue(skCurrentUser, regKey, topKeyString, "2")
+                blnValueWritten = clsReg.WriteValue(currentVersionKey, subKeyName, valueName, "2")
                 If blnValueWritten Then
                     clsLogger.writeLine("Successfully Enabled CD Burning on this machine.")
                 Else
@@ -229,7 +229,7 @@ Public Class cls_ModifyUserAcct
         Else
             clsLogger.writeLine("Failed. Problem reading from HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\Winlogon in registry.")
         End If
-        If skCurrentUser IsNot Nothing Then skCurrentUser.Close()
+        If currentVersionKey IsNot Nothing Then currentVersionKey.Close()
         Return Nothing
     End Function
 

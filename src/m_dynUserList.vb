@@ -4,8 +4,8 @@ Imports System.Diagnostics
 
 Public Module m_dynUserList
 
-    Private cls_Usernfo As New clsUserInfo
-    Private cls_Groupnfo As New clsGroupInfo
+    Private cls_UserInfo As New clsUserInfo
+    Private cls_GroupInfo As New clsGroupInfo
     Public cls_ModifyUserAcct As New cls_ModifyUserAcct
 
 
@@ -110,7 +110,7 @@ Public Module m_dynUserList
 
             AddHandler inListBox.Click, AddressOf ClickListItem
 
-            cls_Usernfo = inClass ' save the class for future use
+            cls_UserInfo = inClass ' save the class for future use
 
         Else
             Dim tempArrayList As New ArrayList
@@ -362,8 +362,8 @@ Public Module m_dynUserList
 
     Public Function getFile(ByVal inFileName As String, ByVal inObject As Object) As Boolean
 
-        Dim cmd, tempName As String
-        Dim count As Integer
+        Dim cmd, accountName As String
+        Dim valuePos As Integer
         Dim sr As StreamReader
         Dim TextLine As String
         Dim logonHrs = New ArrayList
@@ -371,8 +371,8 @@ Public Module m_dynUserList
         Dim objType = inObject.Name
 
         ' For example, "kid.txt" gives the command net user "kid" > "kid.txt".
-        tempName = Trim(inFileName.Replace(".txt", ""))
-        cmd = "net user """ & tempName & """ > """ & inFileName & """"
+        accountName = Trim(inFileName.Replace(".txt", ""))
+        cmd = "net user """ & accountName & """ > """ & inFileName & """"
 
         Try
 
@@ -409,8 +409,8 @@ Public Module m_dynUserList
                                 ' Runs of spaces have become commas, so the text after the last
                                 ' comma is the value. For example, ",,,Monday 8:00 AM - 5:00 PM"
                                 ' gives "Monday 8:00 AM - 5:00 PM".
-                                count = TextLine.LastIndexOf(",") + 1
-                                TextLine = Trim((TextLine).Substring(count))
+                                valuePos = TextLine.LastIndexOf(",") + 1
+                                TextLine = Trim((TextLine).Substring(valuePos))
                                 ' The stored copy uses "|" in place of spaces.
                                 Dim box As Object = TextLine.Replace(" ", "|")
                                 logonHrs.Add(box)

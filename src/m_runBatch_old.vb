@@ -24,17 +24,17 @@ Module m_runBatch_old
     ''' </summary>
     Public Function getFile(ByVal inFileName As String, ByVal inObject As Object) As Boolean
 
-        Dim slashPos As Integer
+        Dim valuePos As Integer
 
         Dim txtFileName As String = inFileName
 
-        Dim sFirstPart, sLine As String
+        Dim accountName, sLine As String
         Dim logDayCtr As Integer = 0
         Dim arrlst As New ArrayList
 
         Dim objType = inObject.Name
         ' The account name comes from the file name; for example, "kid.txt" gives "kid".
-        sFirstPart = Trim(inFileName.Replace(".txt", ""))
+        accountName = Trim(inFileName.Replace(".txt", ""))
 
         Try
 
@@ -73,10 +73,10 @@ Module m_runBatch_old
                             If InStr(sLine, "Logon hours") <> 0 Or sLine.Contains("PM") = True And sLine.Contains("-") = True Then
 
                                 ' With no comma, LastIndexOf gives -1, so the whole line is kept.
-                                slashPos = sLine.LastIndexOf(",") + 1
+                                valuePos = sLine.LastIndexOf(",") + 1
 
                                 ' get rid of all the ones we do not care about.
-                                sLine = Trim(sLine.Substring(slashPos))
+                                sLine = Trim(sLine.Substring(valuePos))
 
                                 ' format and display "clean" information
                                 Dim temp = sLine.Replace(" ", "|")
@@ -109,9 +109,9 @@ Module m_runBatch_old
                 End If
 
             Else  ' Get a new txt file.
-                Dim batFilePath As String = "net user " + sFirstPart + " > " + txtFileName
+                Dim cmd As String = "net user " + accountName + " > " + txtFileName
 
-                Call getSystemUserHours(batFilePath)
+                Call getSystemUserHours(cmd)
 
                 If System.IO.File.Exists(txtFileName) = True Then
                     ' The second call takes the exists branch, and there is no recursion while the
