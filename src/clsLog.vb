@@ -22,11 +22,10 @@ Public Class clsLog
 
     Public Sub getLogs()
         Dim parts As Array
-        Dim clsLg As New clsLog
         Dim i
-        Dim x = clsLg.getLocation()
+        Dim logFile = getLocation()
         Dim loc As String = Nothing
-        parts = Split(x, IO.Path.DirectorySeparatorChar)
+        parts = Split(logFile, IO.Path.DirectorySeparatorChar)
 
         ' Joins every part except the last, giving the folder of the log file: "C:\a\b\app.log"
         ' gives "C:\a\b".
@@ -46,11 +45,10 @@ Public Class clsLog
 
     Public Sub getShutdownLogs()
         Dim parts As Array
-        Dim clsLg As New clsLog
         Dim i
-        Dim x = clsLg.getLocation()
+        Dim logFile = getLocation()
         Dim loc As String = Nothing
-        parts = Split(x, "\")
+        parts = Split(logFile, "\")
 
         For i = 0 To parts.Length - 1
             If (i <> parts.Length - 1) Then
@@ -65,7 +63,6 @@ Public Class clsLog
         Dim sysSi As New clsSystemInfo
         Dim sysDrive = sysSi.getSystemDrive
         Dim pth1 As String
-        pth1 = Nothing
         ' An empty drive letter shows a message and opens nothing.
         If sysDrive <> "" Then
             pth1 = sysDrive & ":\WINDOWS\SchedLgU.Txt"
